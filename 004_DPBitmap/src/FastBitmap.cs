@@ -338,7 +338,7 @@ namespace DPBitmap
                 // The mask is read as width*height*4 bytes of this image, so a smaller or
                 // non-32-bit mask is read past its end.
                 mask.Lock();
-                byte* alpha = (byte*)mask._bitmapData.Scan0;
+                byte* alpha = (byte*)mask._bitmapData.Scan0 + 3;  // the mask's alpha byte
                 byte* dst = (byte*)_bitmapData.Scan0;
 
                 for (int y = 0; y < _bitmap.Height; y++)

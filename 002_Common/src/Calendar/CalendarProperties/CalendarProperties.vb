@@ -388,7 +388,7 @@ Namespace Calendar.CalendarProperties
             End Set
         End Property
 
-        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+        <System.Xml.Serialization.XmlIgnoreAttribute()> _
         Public Property [Culture]() As System.Globalization.CultureInfo
             Get
                 ' Only the culture name is stored, so each read builds a new CultureInfo and two
@@ -400,6 +400,20 @@ Namespace Calendar.CalendarProperties
                 ' Only value.Name is kept, so value must not be Nothing; any customized settings
                 ' on the passed CultureInfo are not stored.
                 Me.cultureField = value.Name
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' XmlSerializer can neither write nor create a CultureInfo, so the Culture element carries
+        ''' the stored culture name through this property.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("Culture", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)> _
+        Public Property CultureName() As String
+            Get
+                Return Me.cultureField
+            End Get
+            Set(ByVal value As String)
+                Me.cultureField = value
             End Set
         End Property
 
