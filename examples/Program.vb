@@ -8,8 +8,9 @@ Module Program
             Case "items" : ItemsExample.Run(rest)
             Case "calendar" : CalendarExample.Run(rest)
             Case "bitmap" : BitmapExample.Run(rest)
+            Case "message" : MessageExample.Run(rest)
             Case Else
-                Console.WriteLine("usage: Examples items|calendar|bitmap ...")
+                Console.WriteLine("usage: Examples items|calendar|bitmap|message ...")
         End Select
     End Sub
 End Module

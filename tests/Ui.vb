@@ -9,6 +9,31 @@ Module Ui
         handler.Invoke(target, New Object() {If(args, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>
+    ''' Runs action once the form is on screen, as a user's click would come.
+    ''' </summary>
+    Sub WhenShown(ByVal form As Form, ByVal action As Action)
+        AddHandler form.Shown, Sub() form.BeginInvoke(action)
+    End Sub
+
+    Function Descendants(ByVal root As Control) As IEnumerable(Of Control)
+        Return root.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
+
+    Function Named(Of T As Control)(ByVal root As Control, ByVal name As String) As T
+        Return Descendants(root).OfType(Of T)().First(Function(c) c.Name = name OrElse c.Text = name)
+    End Function
+
+    ''' <summary>
+    ''' Copies a file of the test folder to where the code looks for it: beside the executable,
+    ''' which under the test runner is the runner's own host.
+    ''' </summary>
+    Sub PlaceBesideExecutable(ByVal relativePath As String, Optional ByVal source As String = Nothing)
+        Dim target As String = IO.Path.Combine(Application.StartupPath, relativePath)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, If(source, relativePath)), target, True)
+    End Sub
+
     Function NewTempFolder() As String
         NewTempFolder = IO.Path.Combine(IO.Path.GetTempPath(), "t" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(NewTempFolder)

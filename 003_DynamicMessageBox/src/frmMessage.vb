@@ -189,7 +189,7 @@ Public Class frmMessage
                 With btn(i)
                     .Visible = True
                     .Text = buttonsString(i).Text
-                    .BackgroundImage = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png")
+                    .BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png"))
                     ' MyButton_Click reads this Tag back as the return code.
                     .Tag = buttonsString(i).Code
                     If Me.Width <= 225 Then
@@ -218,7 +218,7 @@ Public Class frmMessage
                 Me.Text = " "
             End If
             Me.ControlBox = False
-            Me.BackgroundImage = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png")
+            Me.BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png"))
             Me.Focus()
             ShowDialog()
         Catch ex As Exception
@@ -305,7 +305,7 @@ Public Class frmMessage
                     End If
 
 
-                    .BackgroundImage = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png")
+                    .BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png"))
                     .BackColor = Color.Transparent
                     .Location = New Point((bWidth * (i + 1)) - (btn(i).Width / 2), lblMsg.Location.Y + lblMsg.Height + 20 + MessSize)
                     Dim tmpwidth As Integer = TextRenderer.MeasureText(.Text, .Font).Width + 10
@@ -334,7 +334,7 @@ Public Class frmMessage
                 Me.Text = " "
             End If
             Me.ControlBox = False
-            Me.BackgroundImage = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png")
+            Me.BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png"))
             Me.Focus()
             ShowDialog()
             ' If an exception is caught, the function ends without Return and yields the default
@@ -355,7 +355,7 @@ Public Class frmMessage
     ''' each time.
     ''' </summary>
     Private Sub frmMessage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        e.Graphics.DrawImage(System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png"), 0, 0, Me.Width, Me.Height)
+        e.Graphics.DrawImage(System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png")), 0, 0, Me.Width, Me.Height)
     End Sub
 
 
