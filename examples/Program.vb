@@ -9,8 +9,10 @@ Module Program
             Case "calendar" : CalendarExample.Run(rest)
             Case "bitmap" : BitmapExample.Run(rest)
             Case "message" : MessageExample.Run(rest)
+            Case "pictures" : PicturesExample.Run(rest)
+            Case "groups" : GroupsExample.Run(rest)
             Case Else
-                Console.WriteLine("usage: Examples items|calendar|bitmap|message ...")
+                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups ...")
         End Select
     End Sub
 End Module

@@ -34,6 +34,20 @@ Module Ui
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, If(source, relativePath)), target, True)
     End Sub
 
+    ''' <summary>
+    ''' Writes a solid image of the given size in the format that the file name's extension names.
+    ''' </summary>
+    Function WriteImage(ByVal folder As String, ByVal name As String, ByVal width As Integer, ByVal height As Integer, Optional ByVal fill As Color = Nothing) As String
+        Dim path As String = IO.Path.Combine(folder, name)
+        Dim formats As New Dictionary(Of String, Imaging.ImageFormat) From {{".jpg", Imaging.ImageFormat.Jpeg}, {".jpeg", Imaging.ImageFormat.Jpeg},
+            {".png", Imaging.ImageFormat.Png}, {".gif", Imaging.ImageFormat.Gif}, {".bmp", Imaging.ImageFormat.Bmp}, {".tif", Imaging.ImageFormat.Tiff}}
+        Using image As New Bitmap(width, height), g As Graphics = Graphics.FromImage(image)
+            g.Clear(If(fill = Nothing, Color.SteelBlue, fill))
+            image.Save(path, formats(IO.Path.GetExtension(name)))
+        End Using
+        Return path
+    End Function
+
     Function NewTempFolder() As String
         NewTempFolder = IO.Path.Combine(IO.Path.GetTempPath(), "t" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(NewTempFolder)
