@@ -11,8 +11,9 @@ Module Program
             Case "message" : MessageExample.Run(rest)
             Case "pictures" : PicturesExample.Run(rest)
             Case "groups" : GroupsExample.Run(rest)
+            Case "tree" : TreeExample.Run(rest)
             Case Else
-                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups ...")
+                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups|tree ...")
         End Select
     End Sub
 End Module

@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' </summary>
 Module Ui
     Sub Fire(ByVal target As Control, ByVal eventName As String, Optional ByVal args As EventArgs = Nothing)
-        Dim handler As MethodInfo = GetType(Control).GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim handler As MethodInfo = target.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance)
         handler.Invoke(target, New Object() {If(args, EventArgs.Empty)})
     End Sub
 
