@@ -12,8 +12,9 @@ Module Program
             Case "pictures" : PicturesExample.Run(rest)
             Case "groups" : GroupsExample.Run(rest)
             Case "tree" : TreeExample.Run(rest)
+            Case "holidays" : HolidaysExample.Run(rest)
             Case Else
-                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups|tree ...")
+                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups|tree|holidays ...")
         End Select
     End Sub
 End Module
