@@ -13,8 +13,9 @@ Module Program
             Case "groups" : GroupsExample.Run(rest)
             Case "tree" : TreeExample.Run(rest)
             Case "holidays" : HolidaysExample.Run(rest)
+            Case "registration" : RegistrationExample.Run(rest)
             Case Else
-                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups|tree|holidays ...")
+                Console.WriteLine("usage: Examples items|calendar|bitmap|message|pictures|groups|tree|holidays|registration ...")
         End Select
     End Sub
 End Module
