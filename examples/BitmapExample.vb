@@ -8,7 +8,9 @@ Module BitmapExample
         Dim fb As New FastBitmap(New Bitmap(args(0)))
         Console.WriteLine("before (0,0): " & PixelAt(fb).ToString())
         Select Case If(args.Length > 2, args(2), "")
-            Case "alpha" : fb = fb.GetAlpha()
+            Case "alpha"
+                fb = fb.GetAlpha()
+                If fb Is Nothing Then Console.WriteLine("GetAlpha: the image is not 32-bit ARGB") : Return
             Case "mask" : fb.Mask(New FastBitmap(New Bitmap(args(3))))
             Case "opacity" : fb.Opacity(Double.Parse(args(3), Globalization.CultureInfo.InvariantCulture))
         End Select
