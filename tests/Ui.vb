@@ -1,9 +1,12 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Raises a control's protected On... handlers, as Windows Forms does for input.
+''' What the tests share: driving controls, and files for the code under test.
 ''' </summary>
 Module Ui
+    ''' <summary>
+    ''' Raises a control's protected On... handler, as Windows Forms does for input.
+    ''' </summary>
     Sub Fire(ByVal target As Control, ByVal eventName As String, Optional ByVal args As EventArgs = Nothing)
         Dim handler As MethodInfo = target.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance)
         handler.Invoke(target, New Object() {If(args, EventArgs.Empty)})
@@ -37,12 +40,12 @@ Module Ui
     ''' <summary>
     ''' Writes a solid image of the given size in the format that the file name's extension names.
     ''' </summary>
-    Function WriteImage(ByVal folder As String, ByVal name As String, ByVal width As Integer, ByVal height As Integer, Optional ByVal fill As Color = Nothing) As String
+    Function WriteImage(ByVal folder As String, ByVal name As String, ByVal width As Integer, ByVal height As Integer) As String
         Dim path As String = IO.Path.Combine(folder, name)
         Dim formats As New Dictionary(Of String, Imaging.ImageFormat) From {{".jpg", Imaging.ImageFormat.Jpeg}, {".jpeg", Imaging.ImageFormat.Jpeg},
             {".png", Imaging.ImageFormat.Png}, {".gif", Imaging.ImageFormat.Gif}, {".bmp", Imaging.ImageFormat.Bmp}, {".tif", Imaging.ImageFormat.Tiff}}
         Using image As New Bitmap(width, height), g As Graphics = Graphics.FromImage(image)
-            g.Clear(If(fill = Nothing, Color.SteelBlue, fill))
+            g.Clear(Color.SteelBlue)
             image.Save(path, formats(IO.Path.GetExtension(name)))
         End Using
         Return path

@@ -7,8 +7,8 @@ Public Class ImagesButton
     ''' it is closed again at once and the path may use backslashes where MONO_IOMAP is set.
     ''' </summary>
     Public Shared Sub GetImageToBGSkin(ByVal sPath As String, ByVal ctrl As Control)
-        Using fs As New IO.FileStream(sPath, IO.FileMode.Open, IO.FileAccess.Read)
-            ctrl.BackgroundImage = New Bitmap(Image.FromStream(fs))
+        Using fs As New IO.FileStream(sPath, IO.FileMode.Open, IO.FileAccess.Read), decoded As Image = Image.FromStream(fs)
+            ctrl.BackgroundImage = New Bitmap(decoded)
         End Using
     End Sub
 End Class

@@ -24,10 +24,9 @@ Public Class ShellClass
     Friend Const MyComputerPath As String = "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}"
 
     ''' <summary>
-    ''' A special folder constant gives that folder; a path gives the folder at that path.
+    ''' The folder that a special folder constant names.
     ''' </summary>
     Public Function [NameSpace](ByVal vDir As Object) As Folder Implements Shell.NameSpace
-        If TypeOf vDir Is String Then Return New Folder(CStr(vDir))
         Select Case CType(vDir, ShellSpecialFolderConstants)
             Case ShellSpecialFolderConstants.ssfDRIVES
                 Return New Folder(MyComputerPath)
