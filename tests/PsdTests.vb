@@ -20,5 +20,6 @@ Public Class PsdTests
         Assert.Equal(Color.Red.ToArgb(), thumb.GetPixel(2, thumb.Height \ 2).ToArgb())
         Assert.Equal(Color.Blue.ToArgb(), thumb.GetPixel(thumb.Width - 3, thumb.Height \ 2).ToArgb())
         Assert.Equal("sample", Named(Of LabelControl)(tile, "lblPicture").Text)
+        Assert.Equal(New Size(40, 20), grid.ReturnSizeOfPicture(psd))
     End Sub
 End Class

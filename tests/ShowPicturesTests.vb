@@ -50,6 +50,7 @@ Public Class ShowPicturesTests
             Assert.Equal(thumb, Image.FromStream(cached).Size)
         End Using
         Assert.Equal(box.Width, grid.ReturnSizePic())
+        Assert.Equal(New Size(700, 500), grid.ReturnSizeOfPicture(a.sImagePath))
     End Sub
 
     <Fact>
@@ -71,6 +72,15 @@ Public Class ShowPicturesTests
     End Sub
 
     <Fact>
+    Public Sub SortedTilesAreGradedForTheirOwnPictures()
+        Dim small As String = WriteImage(folder, "small.gif", 120, 80), large As String = WriteImage(folder, "p10.jpg", 700, 500)
+        Dim grid As ShowPictures = Load("small.gif", "p10.jpg")
+        grid.SortPictureOfName()
+        Assert.Equal({small}, CType(grid.RemovePictureOfLOwQuilty(), List(Of String)))
+        Assert.Equal({large}, grid.GetListOfPictures())
+    End Sub
+
+    <Fact>
     Public Sub CachedThumbnailIsReadBackUntilRefreshed()
         Dim path As String = WriteImage(folder, "a.png", 100, 100)
         Dim grid As ShowPictures = Load("a.png")
@@ -83,6 +93,17 @@ Public Class ShowPicturesTests
         grid.RefreshPicture(path)
         Dim side As Integer = Picture(Tile(grid, path)).Height
         Assert.Equal(New Size(side, side), Picture(Tile(grid, path)).Image.Size)
+    End Sub
+
+    <Fact>
+    Public Sub RefreshAfterARemovalRebuildsThatPathsTile()
+        Dim paths() As String = {"a.png", "b.png", "c.png", "d.png"}.Select(Function(n) WriteImage(folder, n, 30, 30)).ToArray()
+        Dim grid As ShowPictures = Load("a.png", "b.png", "c.png", "d.png")
+        grid.RemovePicture(paths(0))
+        WriteImage(folder, "c.png", 60, 30)
+        grid.RefreshPicture(paths(2))
+        Assert.Equal(paths.Skip(1), grid.GetListOfPictures())
+        Assert.StartsWith("60 X 30" & vbCrLf, Picture(Tile(grid, paths(2))).ToolTip)
     End Sub
 
     <Fact>

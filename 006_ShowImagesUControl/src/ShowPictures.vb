@@ -664,7 +664,7 @@ Partial Public Class ShowPictures
 
         Dim iCount As Integer = slPicOfName(sPath)
 
-        sdUcPictures.Values(iCount).InitProperties(sPath, True)
+        sdUcPictures(iCount).InitProperties(sPath, True)
     End Sub
     ''' <summary>
     ''' Only the lookups and layout counters are reset; tiles already in Controls stay there and are

@@ -67,8 +67,7 @@ Public Class UcPictureCheckBox
     End Sub
 
     ''' <summary>
-    ''' Call before InitProperties; the quality grade is worked out only when a thumbnail is
-    ''' built from disk.
+    ''' Call before InitProperties, which grades the picture (a PSD excepted) with these values.
     ''' </summary>
     Public Sub Resolutions(ByVal opt As Integer, ByVal min As Integer)
         iOptimalResolution = opt
@@ -85,8 +84,7 @@ Public Class UcPictureCheckBox
         End Set
     End Property
     ''' <summary>
-    ''' iWidth and iHeight are assigned only in GetThumbnail; Resolution's parameters and
-    ''' CreateThumb's locals shadow them.
+    ''' The picture's pixel size, kept by Resolution and by CreateThumb's PSD branch.
     ''' </summary>
     Public Property sSize() As Size
 
@@ -284,12 +282,15 @@ Public Class UcPictureCheckBox
                 End If
             End If
 
-            ' On a cache hit Resolution is skipped, so iQuality and the tooltip keep their
-            ' earlier values.
+            ' On a cache hit the thumbnail comes from the cache, but the grade and tooltip are
+            ' still worked out from this path's own picture.
             If Not ShowPictures._memTable.ContainsKey(sImagePath) Then
                 CreateThumb()
             Else
                 readFromStream()
+                Using mfile As FileStream = File.OpenRead(sImagePath), img As Image = Drawing.Image.FromStream(mfile, False, False)
+                    Resolution(img.Width, img.Height)
+                End Using
             End If
 
             ' Strips the extension, e.g. "IMG_01.jpg" shows as "IMG_01".
@@ -322,6 +323,8 @@ Public Class UcPictureCheckBox
     ''' tooltip.
     ''' </summary>
     Private Sub Resolution(ByVal iWidth As Integer, ByVal iHeight As Integer)
+        Me.iWidth = iWidth
+        Me.iHeight = iHeight
 
         ' With the defaults 300/150, optimal needs more than about 283,465 pixels (472.4 x
         ' 600). Minimal is below about 83,700 (236.2 x 354.3). Anything between is normal.
@@ -422,6 +425,8 @@ Public Class UcPictureCheckBox
 
             Dim imageData As Integer = CInt(imgsource.ImgSource.IS40_ReadImage(imageSource, iWidth, iHeight, 0, 0))
             imgsource.ImgSource.IS40_CloseSource(imageSource)
+            Me.iWidth = iWidth
+            Me.iHeight = iHeight
 
             ' 3 bytes per pixel, e.g. 1000 pixels wide gives 3000 bytes per line.
             Dim sourcebytesperline As UInteger = iWidth * 3
