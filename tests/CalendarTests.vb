@@ -48,6 +48,19 @@ Public Class CalendarTests
     End Sub
 
     <Fact>
+    Public Sub FramesAndThumbnailsReadColorsAndSizesAbove127()
+        Dim xml As String = "<Templates><Template WidthThumbnail=""200"" HeightThumbnail=""150""><PagesPairs><PagesPair><PageLayout yRangeBegin=""200""><DataFrames>" &
+            "<ImageFrame BorderColorArgb=""-65536"" Resolution=""300"" Angle=""180"" srcRectangleCropX=""640"" srcRectangleCropY=""480"" destRectangleCropY=""900"" />" &
+            "<TextFrame Height=""300"" ColorBG=""-1"" BorderColorArgb=""-16776961"" /></DataFrames></PageLayout></PagesPair></PagesPairs></Template></Templates>"
+        Dim t As Definition.TemplatesTemplate = CType(New XmlSerializer(GetType(Definition.Templates)).Deserialize(New IO.StringReader(xml)), Definition.Templates).Template(0)
+        Dim layout As Definition.PageLayout = t.PagesPairs.PagesPair(0).PageLayout
+        Dim frame As Definition.ImageFrame = layout.DataFrames.ImageFrame(0), text As Definition.TextFrame = layout.DataFrames.TextFrame(0)
+        Assert.Equal({200, 150, 200}, {CInt(t.WidthThumbnail), CInt(t.HeightThumbnail), CInt(layout.yRangeBegin)})
+        Assert.Equal({Color.Red.ToArgb(), 300, 180, 640, 480, 900}, {frame.BorderColorArgb, frame.Resolution, frame.Angle, frame.srcRectangleCropX, frame.srcRectangleCropY, frame.destRectangleCropY})
+        Assert.Equal({300, Color.White.ToArgb(), Color.Blue.ToArgb()}, {CInt(text.Height), text.ColorBG, text.BorderColorArgb})
+    End Sub
+
+    <Fact>
     Public Sub CloneGivesAnEqualButSeparateMonth()
         Dim jan As Definition.MonthType = Read(Of Definition.Templates)("Templates.xml").Template(0).Calendar.Months(0)
         Dim copy As Definition.MonthType = CType(jan.Clone(), Definition.MonthType)
@@ -67,6 +80,7 @@ Public Class CalendarTests
         Assert.Equal(New Date(2027, 5, 14), cal.Dates(0).Date)
         Dim may As CalendarProperties.MonthType = cal.Months.Single()
         Assert.Equal("fr-FR", may.Culture.Name)
+        Assert.Equal(Globalization.CultureInfo.InvariantCulture, New CalendarProperties.MonthType().Culture)
         Assert.Equal("14", may.RegularDay.Size)
         Assert.Equal("16711680", may.RegularDay.Font.Color)
 

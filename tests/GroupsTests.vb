@@ -27,11 +27,13 @@ Public Class GroupsTests
         Assert.Equal(0, grids("beach").NumDrawOfV(groups("beach")(0)))
 
         Dim seen As New List(Of String)
-        AddHandler view.UCOfUCMouseClick, Sub(s, e) seen.Add(e.ShowImagesName & " " & e.PictureClickedPath)
-        AddHandler view.UCOfUCMouseUp, Sub(s, e) seen.Add(e.ShowImagesName & " " & e.PictureClickedPath)
+        AddHandler view.UCOfUCMouseClick, Sub(s, e) seen.Add("click " & e.ShowImagesName & " " & e.PictureClickedPath)
+        AddHandler view.UCOfUCMouseUp, Sub(s, e) seen.Add("up " & e.ShowImagesName & " " & e.PictureClickedPath)
         Dim tile As UcPictureCheckBox = grids("home").Controls.OfType(Of UcPictureCheckBox)().First()
+        Assert.Equal(New Size(77, 77), tile.Size)
         Fire(Named(Of Control)(tile, "PictureBox"), "Click")
-        Assert.Equal({"home " & groups("home")(0)}, seen)
+        Fire(Named(Of Control)(tile, "PictureBox"), "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Assert.Equal({"click home " & groups("home")(0), "up home " & groups("home")(0)}, seen)
 
         view.Width += 100
         Assert.Equal(view.Width - 17, labels("beach").Width)

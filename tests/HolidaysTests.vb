@@ -22,13 +22,14 @@ Public Class HolidaysTests
     End Sub
 
     <Fact>
-    Public Sub BlankTypeIsAReligionAndBlankDateIsDayOne()
+    Public Sub BlankCellsReadAsEmptyTextReligionOrDayOne()
         Dim reader As XLSReader = Nothing
         Dim holidays As List(Of XLSReader.Holiday) = Read(IO.Path.Combine("data", "HolidaysBlanks.xls"), reader)
         Assert.Equal("", holidays(0).Type)
         Assert.Equal({"France"}, reader.Religions)
-        Assert.Equal({"Italy"}, reader.Countries)
+        Assert.Equal({"Italy", "Spain"}, reader.Countries)
         Assert.Equal({1, 1, 1}, {holidays(1).Day, holidays(1).Month, holidays(1).Year})
+        Assert.Equal("", holidays(2).Description)
     End Sub
 
     <Fact>

@@ -144,6 +144,11 @@ Public Class ShowPicturesTests
         Assert.Equal({"img1.png", "img2.png", "img10.png"}, grid.GetListOfPictures().Select(Function(p) IO.Path.GetFileName(p)))
         grid.SortPictureOfDate()
         Assert.Equal(names, grid.GetListOfPictures().Select(Function(p) IO.Path.GetFileName(p)))
+
+        grid.RemovePicture(IO.Path.Combine(folder, names(0)))
+        grid.SortPictureOfName()
+        grid.ChekePicture(IO.Path.Combine(folder, names(1)))
+        Assert.Equal({IO.Path.Combine(folder, names(1))}, grid.GetPathesAsCheked())
     End Sub
 
     <Fact>
@@ -158,9 +163,10 @@ Public Class ShowPicturesTests
         Assert.Empty(grid.GetPathesAsCheked())
         grid.ChekePicture(b)
         Assert.Equal({b}, grid.GetPathesAsCheked())
-        Assert.NotEqual(grid.IsCheked(a), grid.IsCheked(b))
+        Assert.True(grid.IsCheked(b))
+        Assert.False(grid.IsCheked(a))
         grid.UnChekePicture(b)
-        Assert.Equal(grid.IsCheked(a), grid.IsCheked(b))
+        Assert.False(grid.IsCheked(b))
         Assert.False(grid.IsCheked(IO.Path.Combine(folder, "none.jpg")))
         Assert.Equal({a, b, a, b, b, b}, changed)
     End Sub

@@ -39,8 +39,9 @@ Public Class XLSReader
 
             Do While reader.Read
                 Dim h As New Holiday()
-                h.Country = reader.GetString(0)
-                h.Description = reader.GetString(1)
+                ' A blank Country or Description reads as "".
+                h.Country = reader.GetValue(0).ToString()
+                h.Description = reader.GetValue(1).ToString()
                 If Not reader.IsDBNull(2) Then
                     h.Type = reader.GetString(2)
                 Else

@@ -352,10 +352,12 @@ Public Class frmMessage
 
     ''' <summary>
     ''' Stretches the skin over the whole form on every paint. It reloads the file from StartupPath
-    ''' each time.
+    ''' each time and disposes it after drawing.
     ''' </summary>
     Private Sub frmMessage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        e.Graphics.DrawImage(System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png")), 0, 0, Me.Width, Me.Height)
+        Using skin As System.Drawing.Image = System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png"))
+            e.Graphics.DrawImage(skin, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 
 

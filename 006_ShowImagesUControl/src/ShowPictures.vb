@@ -181,18 +181,18 @@ Partial Public Class ShowPictures
     End Property
     Public Property WidthAll() As Integer
         Get
-            Return iHeightAll
-        End Get
-        Set(ByVal value As Integer)
-            iHeightAll = value
-        End Set
-    End Property
-    Public Property HeightAll() As Integer
-        Get
             Return iWidthAll
         End Get
         Set(ByVal value As Integer)
             iWidthAll = value
+        End Set
+    End Property
+    Public Property HeightAll() As Integer
+        Get
+            Return iHeightAll
+        End Get
+        Set(ByVal value As Integer)
+            iHeightAll = value
         End Set
     End Property
     Public Property VisibleToolTip() As Boolean
@@ -507,6 +507,7 @@ Partial Public Class ShowPictures
             sdUcPictures.Values.CopyTo(npcArray, 0)
             Return npcArray
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             Return Nothing
         End Try
     End Function
@@ -756,6 +757,7 @@ Partial Public Class ShowPictures
                 ' only used when the tile still shows that path.
                 If sdUcPictures(iCountImage).sImagePath = sPath Then
                     Me.Controls.Remove(sdUcPictures(iCountImage))
+                    sdUcPictures(iCountImage).Dispose()
                     ' slPicOfDate is keyed by date, so the entry is found by its path value; if it
                     ' is absent, -1 makes RemoveAt throw after the tile has already left Controls.
                     slPicOfDate.RemoveAt(slPicOfDate.IndexOfValue(sPath))
@@ -784,10 +786,10 @@ Partial Public Class ShowPictures
             slPicOfName = New SortedList(Of String, Integer)
             For iCounter As Integer = 0 To Filesnames.Length - 1
                 ' Sorting reuses tiles in place: the tile at position i gets the i-th name, so
-                ' only pictures move, not controls. The stored index is i, which equals the tile's
-                ' key only while the keys have no gaps.
+                ' only pictures move, not controls. The stored value is the tile's key, so gaps in
+                ' the keys are handled.
                 sdUcPictures.Values(iCounter).InitProperties(Filesnames(iCounter), False)
-                slPicOfName.Add(Filesnames(iCounter), iCounter)
+                slPicOfName.Add(Filesnames(iCounter), sdUcPictures.Keys(iCounter))
             Next
             Me.Refresh()
         Catch ex As Exception
@@ -797,8 +799,7 @@ Partial Public Class ShowPictures
     Public Sub SortPictureOfDate()
         Try
             slPicOfName = New SortedList(Of String, Integer)
-            ' Same in-place reuse in date order; here the stored value is the tile's real key, so
-            ' gaps in the keys are handled.
+            ' Same in-place reuse in date order, also storing the tile's real key.
             For iCounter As Integer = 0 To slPicOfDate.Count - 1
                 sdUcPictures.Values(iCounter).InitProperties(slPicOfDate.Values(iCounter), False)
                 slPicOfName.Add(slPicOfDate.Values(iCounter), sdUcPictures.Keys(iCounter))
@@ -810,9 +811,9 @@ Partial Public Class ShowPictures
     Public Function IsCheked(ByVal sPath As String) As Boolean
         If (slPicOfName.ContainsKey(sPath)) Then
             If sdUcPictures(slPicOfName(sPath)).ChbPicture.Checked Then
-                Return False
-            Else
                 Return True
+            Else
+                Return False
             End If
         Else
             Return Nothing
@@ -984,7 +985,9 @@ Partial Public Class ShowPictures
             ' Refresh first wipes the previous frame, because CreateGraphics paints straight onto
             ' the screen and nothing redraws the rectangle later.
             Me.Refresh()
-            Me.CreateGraphics.DrawRectangle(Pens.Black, x, y, e.X - x, e.Y - y)
+            Using g As Graphics = Me.CreateGraphics
+                g.DrawRectangle(Pens.Black, x, y, e.X - x, e.Y - y)
+            End Using
         End If
     End Sub
     Private Sub ShowPictures_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp

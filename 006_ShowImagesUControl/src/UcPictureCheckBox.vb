@@ -260,7 +260,10 @@ Public Class UcPictureCheckBox
 
         Dim ms As New MemoryStream(array)
 
-        Me.PictureBox.Image = Image.FromStream(ms)
+        ' A copy, so the image does not depend on the stream closed below.
+        Using cached As Image = Image.FromStream(ms)
+            Me.PictureBox.Image = New Bitmap(cached)
+        End Using
 
         ms.Close()
         ms.Dispose()
@@ -326,9 +329,9 @@ Public Class UcPictureCheckBox
         Me.iWidth = iWidth
         Me.iHeight = iHeight
 
-        ' With the defaults 300/150, optimal needs more than about 283,465 pixels (472.4 x
-        ' 600). Minimal is below about 83,700 (236.2 x 354.3). Anything between is normal.
-        If (40 * iOptimalResolution / 2.54) / 10.0 * (60 * iOptimalResolution / 3 / 10.0) < iWidth * iHeight Then
+        ' With the defaults 300/150, optimal needs more than about 334,770 pixels (472.4 x
+        ' 708.7). Minimal is below about 83,700 (236.2 x 354.3). Anything between is normal.
+        If (40 * iOptimalResolution / 2.54) / 10.0 * (60 * iOptimalResolution / 2.54 / 10.0) < iWidth * iHeight Then
             Me.iQuality = Quality.optimal
         ElseIf (40 * iMinimumResolution / 2.54) / 10.0 * (60 * iMinimumResolution / 2.54 / 10.0) > iWidth * iHeight Then
 
@@ -360,6 +363,7 @@ Public Class UcPictureCheckBox
             Dim resizeImage As System.Drawing.Image = Nothing
 
             Dim ms As New MemoryStream
+            Dim mfile As FileStream = Nothing
 
             If System.IO.Path.GetExtension(sImagePath).ToLower = ".jpg" Or System.IO.Path.GetExtension(sImagePath).ToLower = ".png" Or System.IO.Path.GetExtension(sImagePath).ToLower = ".tif" Or System.IO.Path.GetExtension(sImagePath).ToLower = ".tiff" Or System.IO.Path.GetExtension(sImagePath).ToLower = ".gif" Or System.IO.Path.GetExtension(sImagePath).ToLower = ".bmp" Or System.IO.Path.GetExtension(sImagePath).ToLower = ".jpeg" Then
 
@@ -367,7 +371,7 @@ Public Class UcPictureCheckBox
 
                     Dim callback As Image.GetThumbnailImageAbort = Nothing
                     Dim callbackData As IntPtr = IntPtr.Zero
-                    Dim mfile As FileStream = File.OpenRead(sImagePath)
+                    mfile = File.OpenRead(sImagePath)
                     resizeImage = Drawing.Image.FromStream(mfile, False, False)
 
                     Dim Width = resizeImage.Width
@@ -392,7 +396,8 @@ Public Class UcPictureCheckBox
                     myThumb.Save(ms, ImageFormat.Png)
 
 
-                    Me.PictureBox.Image = Drawing.Image.FromStream(ms)
+                    ' Read from a stream of its own that starts at the first byte and stays open.
+                    Me.PictureBox.Image = Drawing.Image.FromStream(New MemoryStream(ms.ToArray))
 
                     Dim arrImage() As Byte = ms.ToArray
 
@@ -412,6 +417,9 @@ Public Class UcPictureCheckBox
                 Catch ex As ExecutionEngineException
 
                     MsgBox("error" & ex.Message, MsgBoxStyle.Critical)
+                Finally
+                    ' Also closed when the picture cannot be read.
+                    If mfile IsNot Nothing Then mfile.Close()
                 End Try
 
             End If
@@ -455,13 +463,15 @@ Public Class UcPictureCheckBox
 
                 linebytes = dWidth * 3
             Else
-                linebytes = dHeight * 3
+                ' The row stride that IS40_ResizeImage wrote with.
+                linebytes = destbytesperline
 
             End If
             Dim g As Graphics = Me.PictureBox.CreateGraphics()
             Dim hBitMap As IntPtr = imgsource.ImgSource.IS40_RGBToHBITMAP(pDestData, dWidth, dHeight, linebytes, palette, g.GetHdc)
             ' The HDC must be released before this Graphics is used again.
             g.ReleaseHdc()
+            g.Dispose()
 
             ' FromHbitmap makes a GDI+ copy, so the GDI bitmap can be deleted right after.
             Me.PictureBox.Image = Bitmap.FromHbitmap(hBitMap)
@@ -488,6 +498,7 @@ Public Class UcPictureCheckBox
             Dim newRect As New Rectangle(0, 0, PictureBox.Width, PictureBox.Height)
 
             newGraphics.FillRectangle(Brush, newRect)
+            Brush.Dispose()
         End If
 
         If Drawv = True Then

@@ -54,7 +54,7 @@ Public Class ShowPicturesInUserCtr
     End Sub
 
     Protected Overridable Sub OnMouseUped(ByVal e As ShowImagesEventArgs)
-        RaiseEvent UCOfUCMouseClick(Me, e)
+        RaiseEvent UCOfUCMouseUp(Me, e)
     End Sub
 
     Protected Overridable Sub OnMouseDowned(ByVal e As ShowImagesEventArgs)
@@ -62,7 +62,7 @@ Public Class ShowPicturesInUserCtr
     End Sub
 
     Protected Overridable Sub OnMouseClicked(ByVal e As ShowImagesEventArgs)
-        RaiseEvent UCOfUCMouseUp(Me, e)
+        RaiseEvent UCOfUCMouseClick(Me, e)
     End Sub
 
 #End Region
@@ -429,15 +429,18 @@ Public Class ShowPicturesInUserCtr
             Me.Controls.Clear()
             For Each Ctrl As Windows.Forms.Control In tmpControl
                 If Ctrl IsNot Nothing Then
-                    ' Only ShowPictures controls are disposed here. Labels are just removed from
-                    ' Controls.
-                    If TypeOf Ctrl Is ShowPictures Then
+                    ' Headings are disposed with the font that ShowUserCtr gave them.
+                    If TypeOf Ctrl Is Label Then
+                        Dim headingFont As Font = Ctrl.Font
+                        Ctrl.Dispose()
+                        headingFont.Dispose()
+                    ElseIf TypeOf Ctrl Is ShowPictures Then
                         With CType(Ctrl, ShowPictures)
-                            RemoveHandler .UCMouseClick, AddressOf ucShowImg_MouseUp
-                            RemoveHandler .UCDoubleClick, AddressOf ucShowImg_MouseDown
-                            RemoveHandler .UCMouseDown, AddressOf ucShowImg_MouseMove
-                            RemoveHandler .UCMouseMove, AddressOf ucShowImg_MouseDoubleClick
-                            RemoveHandler .UCMouseMove, AddressOf ucShowImg_click
+                            RemoveHandler .UCMouseClick, AddressOf ucShowImg_click
+                            RemoveHandler .UcMouseUp, AddressOf ucShowImg_MouseUp
+                            RemoveHandler .UCMouseDown, AddressOf ucShowImg_MouseDown
+                            RemoveHandler .UCMouseMove, AddressOf ucShowImg_MouseMove
+                            RemoveHandler .UCDoubleClick, AddressOf ucShowImg_MouseDoubleClick
 
                             ' OwnDispose runs before the control's own Dispose.
                             .OwnDispose()

@@ -15,260 +15,260 @@ Namespace imgsource
 Friend Class ImgSource
 
     '-- ENTERING IMGSOURCE(BMP).H:
-    Public Declare Function IS40_DestroyReadBMPLines Lib "_ISource40.dll" Alias "_IS40_DestroyReadBMPLines" (ByVal hSingle As Long) As Long
+    Public Declare Function IS40_DestroyReadBMPLines Lib "_ISource40.dll" Alias "_IS40_DestroyReadBMPLines" (ByVal hSingle As Integer) As Integer
     ''' <summary>
     ''' This ends a write started by IS40_InitWriteBMPLines. The handle must not be used afterwards.
     ''' </summary>
-    Public Declare Function IS40_DestroyWriteBMPLines Lib "_ISource40.dll" Alias "_IS40_DestroyWriteBMPLines" (ByVal hSingle As Long) As Long
+    Public Declare Function IS40_DestroyWriteBMPLines Lib "_ISource40.dll" Alias "_IS40_DestroyWriteBMPLines" (ByVal hSingle As Integer) As Integer
     ''' <summary>
     ''' All four outputs are written through ByRef. pDPIStruct receives the resolution as Double
     ''' values.
     ''' </summary>
-    Public Declare Function IS40_GetBMPDims Lib "_ISource40.dll" Alias "_IS40_GetBMPDims" (ByVal hSource As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByRef puBitDepth As Long, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetBMPDims Lib "_ISource40.dll" Alias "_IS40_GetBMPDims" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByRef puBitDepth As Integer, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' pPal passes the address of the first palette entry, and pPalColors returns how many entries
     ''' were filled. Each entry is 4 bytes, so 256 colours take 1024 bytes.
     ''' </summary>
-    Public Declare Function IS40_GetBMPPalette Lib "_ISource40.dll" Alias "_IS40_GetBMPPalette" (ByVal hSource As Long, ByRef pPalColors As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetBMPPalette Lib "_ISource40.dll" Alias "_IS40_GetBMPPalette" (ByVal hSource As Integer, ByRef pPalColors As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This starts a row-by-row read. The returned handle goes to IS40_ReadNextBMPLine once per row
     ''' and is then released with IS40_DestroyReadBMPLines.
     ''' </summary>
-    Public Declare Function IS40_InitReadBMPLines Lib "_ISource40.dll" Alias "_IS40_InitReadBMPLines" (ByVal hSource As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByRef pPal As RGBQUAD) As Long
+    Public Declare Function IS40_InitReadBMPLines Lib "_ISource40.dll" Alias "_IS40_InitReadBMPLines" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByRef pPal As RGBQUAD) As Integer
     ''' <summary>
     ''' iHeight is signed for the same BMP reason. The returned handle takes one
     ''' IS40_WriteNextBMPLine per row and is then ended with IS40_DestroyWriteBMPLines.
     ''' </summary>
-    Public Declare Function IS40_InitWriteBMPLines Lib "_ISource40.dll" Alias "_IS40_InitWriteBMPLines" (ByVal hDest As Long, ByVal uWidth As Long, ByVal iHeight As Long, ByVal uBitsPerPixel As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ReadBMP Lib "_ISource40.dll" Alias "_IS40_ReadBMP" (ByVal hSource As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByVal uBitsPerPixel As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_InitWriteBMPLines Lib "_ISource40.dll" Alias "_IS40_InitWriteBMPLines" (ByVal hDest As Integer, ByVal uWidth As Integer, ByVal iHeight As Integer, ByVal uBitsPerPixel As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ReadBMP Lib "_ISource40.dll" Alias "_IS40_ReadBMP" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByVal uBitsPerPixel As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' pRow and puRowIndex are both written by the call: the address of the row just decoded and
     ''' the index of that row.
     ''' </summary>
-    Public Declare Function IS40_ReadNextBMPLine Lib "_ISource40.dll" Alias "_IS40_ReadNextBMPLine" (ByVal hSingle As Long, ByRef pRow As Long, ByRef puRowIndex As Long) As Long
+    Public Declare Function IS40_ReadNextBMPLine Lib "_ISource40.dll" Alias "_IS40_ReadNextBMPLine" (ByVal hSingle As Integer, ByRef pRow As Integer, ByRef puRowIndex As Integer) As Integer
     ''' <summary>
     ''' uInRowStride is the byte distance from one row start to the next. It is at least width ×
     ''' bytes per pixel, for example 1920 for a 640-pixel 24-bit RGB row. iHeight is signed, as in
     ''' the BMP format, where a negative height marks a top-down image.
     ''' </summary>
-    Public Declare Function IS40_WriteBMP Lib "_ISource40.dll" Alias "_IS40_WriteBMP" (ByVal hDest As Long, ByVal pImg As Long, ByVal uWidth As Long, ByVal iHeight As Long, ByVal uBitsPerPixel As Long, ByVal uInRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_WriteNextBMPLine Lib "_ISource40.dll" Alias "_IS40_WriteNextBMPLine" (ByVal hSingle As Long, ByVal pRow As Long) As Long
+    Public Declare Function IS40_WriteBMP Lib "_ISource40.dll" Alias "_IS40_WriteBMP" (ByVal hDest As Integer, ByVal pImg As Integer, ByVal uWidth As Integer, ByVal iHeight As Integer, ByVal uBitsPerPixel As Integer, ByVal uInRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_WriteNextBMPLine Lib "_ISource40.dll" Alias "_IS40_WriteNextBMPLine" (ByVal hSingle As Integer, ByVal pRow As Integer) As Integer
 
     '/**** CALLBACKS ****/
-    Public Declare Function IS40_GetCallback Lib "_ISource40.dll" Alias "_IS40_GetCallback" (ByRef puUserData As Long) As Long
+    Public Declare Function IS40_GetCallback Lib "_ISource40.dll" Alias "_IS40_GetCallback" (ByRef puUserData As Integer) As Integer
     ''' <summary>
     ''' pCallback is a raw function address. If it comes from Marshal.GetFunctionPointerForDelegate,
     ''' the delegate must stay referenced for as long as the library may call it. A collected
     ''' delegate leaves the library calling into freed memory. IS40_GetCallback reads back the
     ''' address and user value set here.
     ''' </summary>
-    Public Declare Sub IS40_SetCallback Lib "_ISource40.dll" Alias "_IS40_SetCallback" (ByVal pCallback As Long, ByVal uUserData As Long)
+    Public Declare Sub IS40_SetCallback Lib "_ISource40.dll" Alias "_IS40_SetCallback" (ByVal pCallback As Integer, ByVal uUserData As Integer)
 
     ' TO RESET/ CANCEL an Allocation and Re-Allocation callback, pass NULLs.
-    Public Declare Sub IS40_SetFileReadAllocCallbacks Lib "_ISource40.dll" Alias "_IS40_SetFileReadAllocCallbacks" (ByVal pAlloc As Long, ByVal pReAlloc As Long, _
-                    ByVal pFree As Long, ByVal uUserData As Long)
+    Public Declare Sub IS40_SetFileReadAllocCallbacks Lib "_ISource40.dll" Alias "_IS40_SetFileReadAllocCallbacks" (ByVal pAlloc As Integer, ByVal pReAlloc As Integer, _
+                    ByVal pFree As Integer, ByVal uUserData As Integer)
     ''' <summary>
     ''' The delegate behind pCB must follow the same lifetime rule as IS40_SetCallback. It has to
     ''' outlive every progressive JPG read that can call it.
     ''' </summary>
-    Public Declare Sub IS40_SetJPGProgressiveReadCallback Lib "_ISource40.dll" Alias "_IS40_SetJPGProgressiveReadCallback" (ByVal pCB As Long, ByVal uUserData As Long)
+    Public Declare Sub IS40_SetJPGProgressiveReadCallback Lib "_ISource40.dll" Alias "_IS40_SetJPGProgressiveReadCallback" (ByVal pCB As Integer, ByVal uUserData As Integer)
 
     '/**** CHANNELS ****/
-    Public Declare Function IS40_AlphaBlendSolidColor Lib "_ISource40.dll" Alias "_IS40_AlphaBlendSolidColor" (ByVal pRGBA As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal clrBlend As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_BlendSolidColor Lib "_ISource40.dll" Alias "_IS40_BlendSolidColor" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal clrBlend As Long, ByVal fAmount As Double, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_AlphaBlendSolidColor Lib "_ISource40.dll" Alias "_IS40_AlphaBlendSolidColor" (ByVal pRGBA As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal clrBlend As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_BlendSolidColor Lib "_ISource40.dll" Alias "_IS40_BlendSolidColor" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal clrBlend As Integer, ByVal fAmount As Double, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' pInputPlanes passes the address of the first input plane pointer, one per channel, the
     ''' inverse of IS40_SplitImage.
     ''' </summary>
-    Public Declare Function IS40_CombineImageChannels Lib "_ISource40.dll" Alias "_IS40_CombineImageChannels" (ByRef pInputPlanes As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uInRowStride As Long, ByVal pOutput As Long, ByVal uOutRowStride As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_CombineRGBAndAToRGBA Lib "_ISource40.dll" Alias "_IS40_CombineRGBAndAToRGBA" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRGBRowStride As Long, ByVal pAlpha As Long, ByVal uARowStride As Long, ByVal pRGBA As Long, ByVal uRGBARowStride As Long, ByVal uFillAlpha As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ReorderChannels Lib "_ISource40.dll" Alias "_IS40_ReorderChannels" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uInRowStride As Long, ByVal pOutput As Long, ByVal uOutRowStride As Long, ByRef pOrderArray As Long, ByVal uOrderArraySize As Long) As Long
+    Public Declare Function IS40_CombineImageChannels Lib "_ISource40.dll" Alias "_IS40_CombineImageChannels" (ByRef pInputPlanes As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pOutput As Integer, ByVal uOutRowStride As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_CombineRGBAndAToRGBA Lib "_ISource40.dll" Alias "_IS40_CombineRGBAndAToRGBA" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRGBRowStride As Integer, ByVal pAlpha As Integer, ByVal uARowStride As Integer, ByVal pRGBA As Integer, ByVal uRGBARowStride As Integer, ByVal uFillAlpha As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ReorderChannels Lib "_ISource40.dll" Alias "_IS40_ReorderChannels" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pOutput As Integer, ByVal uOutRowStride As Integer, ByRef pOrderArray As Integer, ByVal uOrderArraySize As Integer) As Integer
     ''' <summary>
     ''' This works in place. The first and third bytes of each pixel trade places and alpha stays,
     ''' so calling it twice restores the original.
     ''' </summary>
-    Public Declare Function IS40_RGBAToBGRA Lib "_ISource40.dll" Alias "_IS40_RGBAToBGRA" (ByVal pRGBA As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_RGBAToBGRA Lib "_ISource40.dll" Alias "_IS40_RGBAToBGRA" (ByVal pRGBA As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This works in place. The first and third bytes of each pixel trade places, so calling it
     ''' twice restores the original.
     ''' </summary>
-    Public Declare Function IS40_RGBToBGR Lib "_ISource40.dll" Alias "_IS40_RGBToBGR" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_RGBToBGR Lib "_ISource40.dll" Alias "_IS40_RGBToBGR" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' A fourth byte, uFillAlpha, is added to each pixel, so a 640-pixel row grows from 1920 to
     ''' 2560 bytes.
     ''' </summary>
-    Public Declare Function IS40_RGBToRGBA Lib "_ISource40.dll" Alias "_IS40_RGBToRGBA" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pRGBAOut As Long, ByVal uOutRowStride As Long, ByVal uFillAlpha As Long) As Long
+    Public Declare Function IS40_RGBToRGBA Lib "_ISource40.dll" Alias "_IS40_RGBToRGBA" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pRGBAOut As Integer, ByVal uOutRowStride As Integer, ByVal uFillAlpha As Integer) As Integer
     ''' <summary>
     ''' pOutPlanes passes the address of the first of the output plane pointers, one per channel.
     ''' </summary>
-    Public Declare Function IS40_SplitImage Lib "_ISource40.dll" Alias "_IS40_SplitImage" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uInRowStride As Long, ByRef pOutPlanes As Long, ByVal uOutRowStride As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ShiftImageChannels Lib "_ISource40.dll" Alias "_IS40_ShiftImageChannels" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uInRowStride As Long, ByVal pOutImage As Long, ByVal uOutRowStride As Long, ByVal iXOffset As Long, ByVal iYOffset As Long, ByVal uBackGround As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_SplitImage Lib "_ISource40.dll" Alias "_IS40_SplitImage" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uInRowStride As Integer, ByRef pOutPlanes As Integer, ByVal uOutRowStride As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ShiftImageChannels Lib "_ISource40.dll" Alias "_IS40_ShiftImageChannels" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pOutImage As Integer, ByVal uOutRowStride As Integer, ByVal iXOffset As Integer, ByVal iYOffset As Integer, ByVal uBackGround As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' Alpha goes to its own 8-bit plane. 640 pixels give a 1920-byte RGB row and a 640-byte alpha
     ''' row.
     ''' </summary>
-    Public Declare Function IS40_SplitRGBAToRGBPlusA Lib "_ISource40.dll" Alias "_IS40_SplitRGBAToRGBPlusA" (ByVal pRGBA As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRGBARowStride As Long, ByVal pRGB As Long, ByVal uRGBRowStride As Long, ByVal pAlpha As Long, ByVal uARowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_SplitRGBAToRGBPlusA Lib "_ISource40.dll" Alias "_IS40_SplitRGBAToRGBPlusA" (ByVal pRGBA As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRGBARowStride As Integer, ByVal pRGB As Integer, ByVal uRGBRowStride As Integer, ByVal pAlpha As Integer, ByVal uARowStride As Integer, ByVal uFlags As Integer) As Integer
 
     '/**** COLOR ****/
-    Public Declare Function IS40_8BitToRGB Lib "_ISource40.dll" Alias "_IS40_8BitToRGB" (ByVal p8Bit As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pRGB As Long, ByVal uOutRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_8BitToRGB Lib "_ISource40.dll" Alias "_IS40_8BitToRGB" (ByVal p8Bit As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pRGB As Integer, ByVal uOutRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' The output has four bytes per pixel against one in, so a 640-pixel row grows from 640 to
     ''' 2560 bytes. uColors says how many entries pPal holds.
     ''' </summary>
-    Public Declare Function IS40_8BitToRGBA Lib "_ISource40.dll" Alias "_IS40_8BitToRGBA" (ByVal p8Bit As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pRGBA As Long, ByVal uOutRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ColorCompare Lib "_ISource40.dll" Alias "_IS40_ColorCompare" (ByVal x As Long, ByVal y As Long, ByVal uTolerance As Long) As Long
-    Public Declare Function IS40_ColorReplaceImage Lib "_ISource40.dll" Alias "_IS40_ColorReplaceImage" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uRowStride As Long, ByVal clrOld As Long, ByVal clrNew As Long, ByVal uTolerance As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_CountImageColors Lib "_ISource40.dll" Alias "_IS40_CountImageColors" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_8BitToRGBA Lib "_ISource40.dll" Alias "_IS40_8BitToRGBA" (ByVal p8Bit As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pRGBA As Integer, ByVal uOutRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ColorCompare Lib "_ISource40.dll" Alias "_IS40_ColorCompare" (ByVal x As Integer, ByVal y As Integer, ByVal uTolerance As Integer) As Integer
+    Public Declare Function IS40_ColorReplaceImage Lib "_ISource40.dll" Alias "_IS40_ColorReplaceImage" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uRowStride As Integer, ByVal clrOld As Integer, ByVal clrNew As Integer, ByVal uTolerance As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_CountImageColors Lib "_ISource40.dll" Alias "_IS40_CountImageColors" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uRowStride As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' The returned handle is for IS40_FindClosestColor. Each one is released once with
     ''' IS40_DestroyColorMatcher.
     ''' </summary>
-    Public Declare Function IS40_CreateColorMatcher Lib "_ISource40.dll" Alias "_IS40_CreateColorMatcher" (ByRef pPal As RGBQUAD, ByVal uPalColors As Long) As Long
-    Public Declare Function IS40_DestroyColorMatcher Lib "_ISource40.dll" Alias "_IS40_DestroyColorMatcher" (ByVal hISCM As Long) As Long
+    Public Declare Function IS40_CreateColorMatcher Lib "_ISource40.dll" Alias "_IS40_CreateColorMatcher" (ByRef pPal As RGBQUAD, ByVal uPalColors As Integer) As Integer
+    Public Declare Function IS40_DestroyColorMatcher Lib "_ISource40.dll" Alias "_IS40_DestroyColorMatcher" (ByVal hISCM As Integer) As Integer
     ''' <summary>
     ''' This returns an index into the palette given to IS40_CreateColorMatcher.
     ''' </summary>
-    Public Declare Function IS40_FindClosestColor Lib "_ISource40.dll" Alias "_IS40_FindClosestColor" (ByVal hISCM As Long, ByVal r As Byte, ByVal g As Byte, ByVal b As Byte) As Long
-    Public Declare Function IS40_FindColorsUsedIn8BitImage Lib "_ISource40.dll" Alias "_IS40_FindColorsUsedIn8BitImage" (ByVal p8Bit As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByRef puColors As Long) As Long
+    Public Declare Function IS40_FindClosestColor Lib "_ISource40.dll" Alias "_IS40_FindClosestColor" (ByVal hISCM As Integer, ByVal r As Byte, ByVal g As Byte, ByVal b As Byte) As Integer
+    Public Declare Function IS40_FindColorsUsedIn8BitImage Lib "_ISource40.dll" Alias "_IS40_FindColorsUsedIn8BitImage" (ByVal p8Bit As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByRef puColors As Integer) As Integer
     ' Note that the parameter puColorsFound should be checked after return, as it
     ' is set to the actual number of colors found.
-    Public Declare Function IS40_Get8BitPaletteFromRGB Lib "_ISource40.dll" Alias "_IS40_Get8BitPaletteFromRGB" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByRef puColorsFound As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_GetFirstNColorsInRGB Lib "_ISource40.dll" Alias "_IS40_GetFirstNColorsInRGB" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_Get8BitPaletteFromRGB Lib "_ISource40.dll" Alias "_IS40_Get8BitPaletteFromRGB" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByRef puColorsFound As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_GetFirstNColorsInRGB Lib "_ISource40.dll" Alias "_IS40_GetFirstNColorsInRGB" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' Output rows pack eight pixels per byte, so a 100-pixel-wide image needs a uOutRowStride of
     ''' at least 13.
     ''' </summary>
-    Public Declare Function IS40_GrayscaleTo1Bit Lib "_ISource40.dll" Alias "_IS40_GrayscaleTo1Bit" (ByVal pImg8 As Long, ByVal w As Long, ByVal h As Long, ByVal uInRowStride As Long, ByVal pImg1 As Long, ByVal uOutRowStride As Long, ByVal uMode As Long, ByVal uParam As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_HSLToRGB Lib "_ISource40.dll" Alias "_IS40_HSLToRGB" (ByVal pInputD As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uOutRowStride As Long, ByVal pOutput As Long) As Long
+    Public Declare Function IS40_GrayscaleTo1Bit Lib "_ISource40.dll" Alias "_IS40_GrayscaleTo1Bit" (ByVal pImg8 As Integer, ByVal w As Integer, ByVal h As Integer, ByVal uInRowStride As Integer, ByVal pImg1 As Integer, ByVal uOutRowStride As Integer, ByVal uMode As Integer, ByVal uParam As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_HSLToRGB Lib "_ISource40.dll" Alias "_IS40_HSLToRGB" (ByVal pInputD As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uOutRowStride As Integer, ByVal pOutput As Integer) As Integer
     ''' <summary>
     ''' h, s and l go in as Double, and r, g and b are written back through ByRef.
     ''' </summary>
-    Public Declare Function IS40_HSLToRGBSingle Lib "_ISource40.dll" Alias "_IS40_HSLToRGBSingle" (ByVal h As Double, ByVal s As Double, ByVal l As Double, ByRef r As Long, ByRef g As Long, ByRef b As Long) As Long
-    Public Declare Function IS40_HSVToRGB Lib "_ISource40.dll" Alias "_IS40_HSVToRGB" (ByVal pInputD As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uOutRowStride As Long, ByVal pOutput As Long) As Long
-    Public Declare Function IS40_HSVToRGBSingle Lib "_ISource40.dll" Alias "_IS40_HSVToRGBSingle" (ByVal h As Double, ByVal s As Double, ByVal v As Double, ByRef r As Long, ByRef g As Long, ByRef b As Long) As Long
+    Public Declare Function IS40_HSLToRGBSingle Lib "_ISource40.dll" Alias "_IS40_HSLToRGBSingle" (ByVal h As Double, ByVal s As Double, ByVal l As Double, ByRef r As Integer, ByRef g As Integer, ByRef b As Integer) As Integer
+    Public Declare Function IS40_HSVToRGB Lib "_ISource40.dll" Alias "_IS40_HSVToRGB" (ByVal pInputD As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uOutRowStride As Integer, ByVal pOutput As Integer) As Integer
+    Public Declare Function IS40_HSVToRGBSingle Lib "_ISource40.dll" Alias "_IS40_HSVToRGBSingle" (ByVal h As Double, ByVal s As Double, ByVal v As Double, ByRef r As Integer, ByRef g As Integer, ByRef b As Integer) As Integer
     ''' <summary>
     ''' This works in place and keeps uChannelsPerPixel bytes per pixel. IS40_ImageToGrayScale8Bit
     ''' writes a one-byte-per-pixel copy instead.
     ''' </summary>
-    Public Declare Function IS40_ImageToGrayScale Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScale" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uRowStride As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ImageToGrayScale8Bit Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScale8Bit" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uInRowStride As Long, ByVal pOutput As Long, ByVal uOutRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_ImageToGrayScale Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScale" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uRowStride As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ImageToGrayScale8Bit Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScale8Bit" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pOutput As Integer, ByVal uOutRowStride As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' Weights of 0.299, 0.587 and 0.114 give the common luma mix. Because they sum to 1, full
     ''' white stays at 255.
     ''' </summary>
-    Public Declare Function IS40_ImageToGrayScale8BitWeighted Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScale8BitWeighted" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uInRowStride As Long, ByVal pOutput As Long, ByVal uOutRowStride As Long, ByVal rw As Double, ByVal gw As Double, ByVal bw As Double, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_ImageToGrayScale8BitWeighted Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScale8BitWeighted" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pOutput As Integer, ByVal uOutRowStride As Integer, ByVal rw As Double, ByVal gw As Double, ByVal bw As Double, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This works in place. The same weight rule applies: weights summing to 1 keep full white at
     ''' 255.
     ''' </summary>
-    Public Declare Function IS40_ImageToGrayScaleWeighted Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScaleWeighted" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uRowStride As Long, ByVal rw As Double, ByVal gw As Double, ByVal bw As Double, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_ImageToGrayScaleWeighted Lib "_ISource40.dll" Alias "_IS40_ImageToGrayScaleWeighted" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uRowStride As Integer, ByVal rw As Double, ByVal gw As Double, ByVal bw As Double, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' Below 8 bits, several pixels share a byte. A 101-pixel row takes 51 bytes at 4 bits, 26 at 2
     ''' bits and 13 at 1 bit.
     ''' </summary>
-    Public Declare Function IS40_Pack8BitBuffer Lib "_ISource40.dll" Alias "_IS40_Pack8BitBuffer" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pOutput As Long, ByVal uBPP As Long, ByVal bPadRows As Long, ByVal uOutRowStride As Long) As Long
+    Public Declare Function IS40_Pack8BitBuffer Lib "_ISource40.dll" Alias "_IS40_Pack8BitBuffer" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pOutput As Integer, ByVal uBPP As Integer, ByVal bPadRows As Integer, ByVal uOutRowStride As Integer) As Integer
     ''' <summary>
     ''' uColors caps the palette size, and puColorsUsed reports how many entries the result actually
     ''' uses, which can be fewer.
     ''' </summary>
-    Public Declare Function IS40_QuantizeRGBATo8Bit Lib "_ISource40.dll" Alias "_IS40_QuantizeRGBATo8Bit" (ByVal pRGBA As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pOut8 As Long, ByVal uOutRowStride As Long, ByVal uColors As Long, ByRef pal As RGBQUAD, ByVal bFSDither As Long, ByRef puColorsUsed As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_QuantizeRGBTo8Bit Lib "_ISource40.dll" Alias "_IS40_QuantizeRGBTo8Bit" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal p8Bit As Long, ByVal uOutRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByVal uDitherStyle As Long, ByVal uDitherErrorMax As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_QuantizeRGBATo8Bit Lib "_ISource40.dll" Alias "_IS40_QuantizeRGBATo8Bit" (ByVal pRGBA As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pOut8 As Integer, ByVal uOutRowStride As Integer, ByVal uColors As Integer, ByRef pal As RGBQUAD, ByVal bFSDither As Integer, ByRef puColorsUsed As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_QuantizeRGBTo8Bit Lib "_ISource40.dll" Alias "_IS40_QuantizeRGBTo8Bit" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal p8Bit As Integer, ByVal uOutRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByVal uDitherStyle As Integer, ByVal uDitherErrorMax As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' bX555 chooses 5-5-5 (15 bits used) over 5-6-5, where green gets a sixth bit. White is
     ''' &amp;HFFFF in 5-6-5 and &amp;H7FFF in 5-5-5, or &amp;HFFFF when bSetHighBitIn555 sets the
     ''' spare top bit. Each output pixel is 2 bytes, so 640 pixels take 1280.
     ''' </summary>
-    Public Declare Function IS40_RGB24ToRGB16 Lib "_ISource40.dll" Alias "_IS40_RGB24ToRGB16" (ByVal pRGB24 As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal pRGB16 As Long, ByVal bX555 As Long, ByVal bSetHighBitIn555 As Long) As Long
+    Public Declare Function IS40_RGB24ToRGB16 Lib "_ISource40.dll" Alias "_IS40_RGB24ToRGB16" (ByVal pRGB24 As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal pRGB16 As Integer, ByVal bX555 As Integer, ByVal bSetHighBitIn555 As Integer) As Integer
     ''' <summary>
     ''' The 1-bit output uses the same packing: ceil(width / 8) bytes per row at least, so 13 bytes
     ''' for 100 pixels.
     ''' </summary>
-    Public Declare Function IS40_RGBTo1Bit Lib "_ISource40.dll" Alias "_IS40_RGBTo1Bit" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal p1Bit As Long, ByVal uOutRowStride As Long, ByVal uK As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_RGBTo8BitBestFit Lib "_ISource40.dll" Alias "_IS40_RGBTo8BitBestFit" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal p8Bit As Long, ByVal uOutRowStride As Long, ByVal uColors As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_RGBTo8BitDithered Lib "_ISource40.dll" Alias "_IS40_RGBTo8BitDithered" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal p8Bit As Long, ByVal uOutRowStride As Long, ByVal uColors As Long, ByRef pal As RGBQUAD, ByVal uDitherStyle As Long, ByVal uDitherErrorMax As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_RGBToHSL Lib "_ISource40.dll" Alias "_IS40_RGBToHSL" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pOutD As Long) As Long
+    Public Declare Function IS40_RGBTo1Bit Lib "_ISource40.dll" Alias "_IS40_RGBTo1Bit" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal p1Bit As Integer, ByVal uOutRowStride As Integer, ByVal uK As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_RGBTo8BitBestFit Lib "_ISource40.dll" Alias "_IS40_RGBTo8BitBestFit" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal p8Bit As Integer, ByVal uOutRowStride As Integer, ByVal uColors As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_RGBTo8BitDithered Lib "_ISource40.dll" Alias "_IS40_RGBTo8BitDithered" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal p8Bit As Integer, ByVal uOutRowStride As Integer, ByVal uColors As Integer, ByRef pal As RGBQUAD, ByVal uDitherStyle As Integer, ByVal uDitherErrorMax As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_RGBToHSL Lib "_ISource40.dll" Alias "_IS40_RGBToHSL" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pOutD As Integer) As Integer
     ''' <summary>
     ''' The 8-bit channels go in, and h, s and l are written back as Double through ByRef.
     ''' </summary>
-    Public Declare Function IS40_RGBToHSLSingle Lib "_ISource40.dll" Alias "_IS40_RGBToHSLSingle" (ByVal r As Byte, ByVal g As Byte, ByVal b As Byte, ByRef h As Double, ByRef s As Double, ByRef l As Double) As Long
-    Public Declare Function IS40_RGBToHSV Lib "_ISource40.dll" Alias "_IS40_RGBToHSV" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInRowStride As Long, ByVal pOutD As Long) As Long
-    Public Declare Function IS40_RGBToHSVSingle Lib "_ISource40.dll" Alias "_IS40_RGBToHSVSingle" (ByVal r As Byte, ByVal g As Byte, ByVal b As Byte, ByRef h As Double, ByRef s As Double, ByRef v As Double) As Long
-    Public Declare Function IS40_SwapPaletteEntriesIn8Bit Lib "_ISource40.dll" Alias "_IS40_SwapPaletteEntriesIn8Bit" (ByVal p8 As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByRef pPal As RGBQUAD, ByVal idx1 As Byte, ByVal idx2 As Byte) As Long
+    Public Declare Function IS40_RGBToHSLSingle Lib "_ISource40.dll" Alias "_IS40_RGBToHSLSingle" (ByVal r As Byte, ByVal g As Byte, ByVal b As Byte, ByRef h As Double, ByRef s As Double, ByRef l As Double) As Integer
+    Public Declare Function IS40_RGBToHSV Lib "_ISource40.dll" Alias "_IS40_RGBToHSV" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInRowStride As Integer, ByVal pOutD As Integer) As Integer
+    Public Declare Function IS40_RGBToHSVSingle Lib "_ISource40.dll" Alias "_IS40_RGBToHSVSingle" (ByVal r As Byte, ByVal g As Byte, ByVal b As Byte, ByRef h As Double, ByRef s As Double, ByRef v As Double) As Integer
+    Public Declare Function IS40_SwapPaletteEntriesIn8Bit Lib "_ISource40.dll" Alias "_IS40_SwapPaletteEntriesIn8Bit" (ByVal p8 As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByRef pPal As RGBQUAD, ByVal idx1 As Byte, ByVal idx2 As Byte) As Integer
     ''' <summary>
     ''' This is the inverse of packing. The output holds one byte per pixel, so 101 pixels take 101
     ''' bytes per row.
     ''' </summary>
-    Public Declare Function IS40_UnpackBufferTo8Bit Lib "_ISource40.dll" Alias "_IS40_UnpackBufferTo8Bit" (ByVal pInput As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uInBPP As Long, ByVal pOut8Bit As Long) As Long
+    Public Declare Function IS40_UnpackBufferTo8Bit Lib "_ISource40.dll" Alias "_IS40_UnpackBufferTo8Bit" (ByVal pInput As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uInBPP As Integer, ByVal pOut8Bit As Integer) As Integer
 
     '-- ENTERING IMGSOURCE3.H(BMPFNS.C):
-    Public Declare Function IS40_1BitToDIB Lib "_ISource40.dll" Alias "_IS40_1BitToDIB" (ByVal p1Bit As Long, ByVal uWidthPix As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByRef pPal As RGBQUAD, ByRef pOutBuf As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_1BitToDIB Lib "_ISource40.dll" Alias "_IS40_1BitToDIB" (ByVal p1Bit As Integer, ByVal uWidthPix As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByRef pPal As RGBQUAD, ByRef pOutBuf As Integer, ByVal uFlags As Integer) As Integer
     ' This routine sets the method used for creating HBITMAP objects.
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_SetHBITMAPCreateMethod")> Public Shared Sub IS40_SetHBITMAPCreateMethod(ByVal uMethod As UInteger)
     End Sub
-    Public Declare Function IS40_8BitToDIB Lib "_ISource40.dll" Alias "_IS40_8BitToDIB" (ByVal p8Bit As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal uColors As Long, ByVal uBPP As Long, ByRef pPal As RGBQUAD, ByRef pOutBuf As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_8BitToDIB Lib "_ISource40.dll" Alias "_IS40_8BitToDIB" (ByVal p8Bit As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal uColors As Integer, ByVal uBPP As Integer, ByRef pPal As RGBQUAD, ByRef pOutBuf As Integer, ByVal uFlags As Integer) As Integer
     ' Free an HBITMAP or HPALETTE that is no longer needed.
     Public Declare Function DeleteObject Lib "gdi32" Alias "DeleteObject" (ByVal hObject As IntPtr) As Boolean
 
     '-- ENTERING IMGSOURCE6.H(CONVERT.C):
     ' Convert a 16bpc image to 8bpc or 8bpc to 16bpc.
-    Public Declare Function IS40_Convert16bpcTo8bpc Lib "_ISource40.dll" Alias "_IS40_Convert16bpcTo8bpc" (ByVal pImageIn As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uInRowStride As Long, ByVal pImageOut As Long, ByVal uOutRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_Convert16bpcTo8bpc Lib "_ISource40.dll" Alias "_IS40_Convert16bpcTo8bpc" (ByVal pImageIn As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pImageOut As Integer, ByVal uOutRowStride As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' Output channels are twice the size of the input channels. A 100-pixel RGB row grows from 300
     ''' bytes to 600, so uOutRowStride must be at least twice the packed input row.
     ''' </summary>
-    Public Declare Function IS40_Convert8bpcTo16bpc Lib "_ISource40.dll" Alias "_IS40_Convert8bpcTo16bpc" (ByVal pImageIn As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uInRowStride As Long, ByVal pImageOut As Long, ByVal uOutRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_Convert8bpcTo16bpc Lib "_ISource40.dll" Alias "_IS40_Convert8bpcTo16bpc" (ByVal pImageIn As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uInRowStride As Integer, ByVal pImageOut As Integer, ByVal uOutRowStride As Integer, ByVal uFlags As Integer) As Integer
 
     '-- ENTERING IMGSOURCE7.H(DIBTOOLS.C):
-    Public Declare Function IS40_DCToRGB Lib "_ISource40.dll" Alias "_IS40_DCToRGB" (ByVal hDC As Long, ByVal uXStart As Long, ByVal uYStart As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal pOutBuf As Long) As Long
+    Public Declare Function IS40_DCToRGB Lib "_ISource40.dll" Alias "_IS40_DCToRGB" (ByVal hDC As Integer, ByVal uXStart As Integer, ByVal uYStart As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal pOutBuf As Integer) As Integer
     ' Get the bit count of a DIB.  Clipboard versions of DIBs can return an
     ' erroneous bitcount of 2x the actual value, but this routine handles that.
-    Public Declare Function IS40_DIBBitCount Lib "_ISource40.dll" Alias "_IS40_DIBBitCount" (ByVal pDIB As Long, ByRef puBitCount As Long) As Long
-    Public Declare Function IS40_DIBHeight Lib "_ISource40.dll" Alias "_IS40_DIBHeight" (ByVal pDIB As Long, ByRef piWidth As Long) As Long
-    Public Declare Function IS40_DIBPartsToRGB Lib "_ISource40.dll" Alias "_IS40_DIBPartsToRGB" (ByVal pDIBBits As Long, ByRef pBMIH As BITMAPINFOHEADER, ByRef pPalette As RGBQUAD, ByVal pOutBuf As Long) As Long
+    Public Declare Function IS40_DIBBitCount Lib "_ISource40.dll" Alias "_IS40_DIBBitCount" (ByVal pDIB As Integer, ByRef puBitCount As Integer) As Integer
+    Public Declare Function IS40_DIBHeight Lib "_ISource40.dll" Alias "_IS40_DIBHeight" (ByVal pDIB As Integer, ByRef piWidth As Integer) As Integer
+    Public Declare Function IS40_DIBPartsToRGB Lib "_ISource40.dll" Alias "_IS40_DIBPartsToRGB" (ByVal pDIBBits As Integer, ByRef pBMIH As BITMAPINFOHEADER, ByRef pPalette As RGBQUAD, ByVal pOutBuf As Integer) As Integer
     ''' <summary>
     ''' In a packed DIB the pixels follow the header and the palette. The address returned here lets
     ''' pixel code skip both.
     ''' </summary>
-    Public Declare Function IS40_DIBPixelStart Lib "_ISource40.dll" Alias "_IS40_DIBPixelStart" (ByVal pDIB As Long) As Long
-    Public Declare Function IS40_DIBToColormapped Lib "_ISource40.dll" Alias "_IS40_DIBToColormapped" (ByVal pDIB As Long, ByVal uDesiredBitDepth As Long, ByRef uColorsInPal As Long, ByRef pPal As RGBQUAD, ByVal pOutBuf As Long) As Long
+    Public Declare Function IS40_DIBPixelStart Lib "_ISource40.dll" Alias "_IS40_DIBPixelStart" (ByVal pDIB As Integer) As Integer
+    Public Declare Function IS40_DIBToColormapped Lib "_ISource40.dll" Alias "_IS40_DIBToColormapped" (ByVal pDIB As Integer, ByVal uDesiredBitDepth As Integer, ByRef uColorsInPal As Integer, ByRef pPal As RGBQUAD, ByVal pOutBuf As Integer) As Integer
     ''' <summary>
     ''' The HBITMAP comes back as an Integer. It must be wrapped in an IntPtr before it is passed to
     ''' DeleteObject, which takes an IntPtr.
     ''' </summary>
     Public Declare Function IS40_DIBToHBITMAP Lib "_ISource40.dll" Alias "_IS40_DIBToHBITMAP" (ByVal pDIB As IntPtr, ByVal hPal As Integer, ByVal hDC As Integer) As Integer
-    Public Declare Function IS40_DIBToRGB Lib "_ISource40.dll" Alias "_IS40_DIBToRGB" (ByVal pDIB As Long, ByVal pOutBuf As Long) As Long
-    Public Declare Function IS40_DIBToRGBA Lib "_ISource40.dll" Alias "_IS40_DIBToRGBA" (ByVal pDIB As Long, ByVal uDefAlpha As Long, ByVal pOutBuf As Long) As Long
-    Public Declare Function IS40_DIBWidth Lib "_ISource40.dll" Alias "_IS40_DIBWidth" (ByVal pDIB As Long, ByRef puWidth As Long) As Long
-    Public Declare Function IS40_GetDIBPalette Lib "_ISource40.dll" Alias "_IS40_GetDIBPalette" (ByVal pDIB As Long, ByRef puColorsUsed As Long) As Long
+    Public Declare Function IS40_DIBToRGB Lib "_ISource40.dll" Alias "_IS40_DIBToRGB" (ByVal pDIB As Integer, ByVal pOutBuf As Integer) As Integer
+    Public Declare Function IS40_DIBToRGBA Lib "_ISource40.dll" Alias "_IS40_DIBToRGBA" (ByVal pDIB As Integer, ByVal uDefAlpha As Integer, ByVal pOutBuf As Integer) As Integer
+    Public Declare Function IS40_DIBWidth Lib "_ISource40.dll" Alias "_IS40_DIBWidth" (ByVal pDIB As Integer, ByRef puWidth As Integer) As Integer
+    Public Declare Function IS40_GetDIBPalette Lib "_ISource40.dll" Alias "_IS40_GetDIBPalette" (ByVal pDIB As Integer, ByRef puColorsUsed As Integer) As Integer
     ''' <summary>
     ''' DIB rows are padded to whole 4-byte units, so the stride is ((width × bit depth + 31) \ 32)
     ''' × 4. A 101-pixel 24-bit row holds 303 bytes of pixels and takes 304. A 100-pixel 1-bit row
     ''' takes 16 bytes, not 13.
     ''' </summary>
-    Public Declare Function IS40_GetDIBRowStride Lib "_ISource40.dll" Alias "_IS40_GetDIBRowStride" (ByVal uWidth As Long, ByVal uBitDepth As Long) As Long
-    Public Declare Function IS40_GetHBITMAPDimensions Lib "_ISource40.dll" Alias "_IS40_GetHBITMAPDimensions" (ByVal hBmp As Long, ByRef puWidth As Long, ByRef puHeight As Long) As Long
+    Public Declare Function IS40_GetDIBRowStride Lib "_ISource40.dll" Alias "_IS40_GetDIBRowStride" (ByVal uWidth As Integer, ByVal uBitDepth As Integer) As Integer
+    Public Declare Function IS40_GetHBITMAPDimensions Lib "_ISource40.dll" Alias "_IS40_GetHBITMAPDimensions" (ByVal hBmp As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer) As Integer
     ''' <summary>
     ''' A packed DIB holds a 40-byte header, 4 bytes per palette colour and the padded rows. For
     ''' example, 100 × 100 at 8 bits with 256 colours is 40 + 1024 + 10000 = 11064 bytes.
     ''' </summary>
-    Public Declare Function IS40_GetISDIBSize Lib "_ISource40.dll" Alias "_IS40_GetISDIBSize" (ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBitsPerPixel As Long, ByVal uPalColors As Long) As Long
-    Public Declare Function IS40_HBITMAPToDIB Lib "_ISource40.dll" Alias "_IS40_HBITMAPToDIB" (ByVal hBmp As Long, ByVal hPal As Long) As Long
-    Public Declare Function IS40_HBITMAPToRGB Lib "_ISource40.dll" Alias "_IS40_HBITMAPToRGB" (ByVal hBmp As Long, ByVal hDC As Long, ByVal hPal As Long, ByRef pOutBuf As Long) As Long
-    Public Declare Function IS40_HBITMAPToRGBA Lib "_ISource40.dll" Alias "_IS40_HBITMAPToRGBA" (ByVal hBmp As Long, ByVal hDC As Long, ByVal hPal As Long, ByVal uDefAlpha As Long, ByRef pOutBuf As Long) As Long
-    Public Declare Function IS40_RGB16ToDIB Lib "_ISource40.dll" Alias "_IS40_RGB16ToDIB" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByRef pOutBuf As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_RGBAToDIB Lib "_ISource40.dll" Alias "_IS40_RGBAToDIB" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByRef pOutBuf As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetISDIBSize Lib "_ISource40.dll" Alias "_IS40_GetISDIBSize" (ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBitsPerPixel As Integer, ByVal uPalColors As Integer) As Integer
+    Public Declare Function IS40_HBITMAPToDIB Lib "_ISource40.dll" Alias "_IS40_HBITMAPToDIB" (ByVal hBmp As Integer, ByVal hPal As Integer) As Integer
+    Public Declare Function IS40_HBITMAPToRGB Lib "_ISource40.dll" Alias "_IS40_HBITMAPToRGB" (ByVal hBmp As Integer, ByVal hDC As Integer, ByVal hPal As Integer, ByRef pOutBuf As Integer) As Integer
+    Public Declare Function IS40_HBITMAPToRGBA Lib "_ISource40.dll" Alias "_IS40_HBITMAPToRGBA" (ByVal hBmp As Integer, ByVal hDC As Integer, ByVal hPal As Integer, ByVal uDefAlpha As Integer, ByRef pOutBuf As Integer) As Integer
+    Public Declare Function IS40_RGB16ToDIB Lib "_ISource40.dll" Alias "_IS40_RGB16ToDIB" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByRef pOutBuf As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_RGBAToDIB Lib "_ISource40.dll" Alias "_IS40_RGBAToDIB" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByRef pOutBuf As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' The HPALETTE returned here is also a GDI object. It needs one DeleteObject once no drawing
     ''' call uses it as hPal.
     ''' </summary>
-    Public Declare Function IS40_RGBQUADToHPALETTE Lib "_ISource40.dll" Alias "_IS40_RGBQUADToHPALETTE" (ByRef pPal As RGBQUAD, ByVal uColors As Long) As Long
+    Public Declare Function IS40_RGBQUADToHPALETTE Lib "_ISource40.dll" Alias "_IS40_RGBQUADToHPALETTE" (ByRef pPal As RGBQUAD, ByVal uColors As Integer) As Integer
     ''' <summary>
     ''' The returned HBITMAP belongs to the caller and is released with DeleteObject once it is no
     ''' longer drawn. The garbage collector does not reclaim GDI handles. A bitmap still selected
     ''' into a device context cannot be deleted, and DeleteObject then returns False.
     ''' </summary>
     Public Declare Function IS40_RGBToHBITMAP Lib "_ISource40.dll" Alias "_IS40_RGBToHBITMAP" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal hPal As Integer, ByVal hDC As IntPtr) As IntPtr
-    Public Declare Function IS40_RGBToDIB Lib "_ISource40.dll" Alias "_IS40_RGBToDIB" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByRef pOutBuf As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_RGBToDIB Lib "_ISource40.dll" Alias "_IS40_RGBToDIB" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByRef pOutBuf As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This is a second binding of the same export, also declared above with a UInteger parameter.
     ''' The two differ only in parameter type, so overload resolution picks one from the argument:
@@ -280,7 +280,7 @@ Friend Class ImgSource
     ''' This swaps the two bytes of every 16-bit channel in place, which is why there is no output
     ''' buffer. Calling it twice restores the data. A 100-pixel RGB row spans 600 bytes here.
     ''' </summary>
-    Public Declare Function IS40_SwapByteOrderIn16bpcImage Lib "_ISource40.dll" Alias "_IS40_SwapByteOrderIn16bpcImage" (ByVal pImageIn As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uInRowStride As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_SwapByteOrderIn16bpcImage Lib "_ISource40.dll" Alias "_IS40_SwapByteOrderIn16bpcImage" (ByVal pImageIn As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uInRowStride As Integer, ByVal uFlags As Integer) As Integer
 
     '/**** DRAWING ****/
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_Draw1Bit")> Public Shared Function IS40_Draw1Bit(ByVal hDC As IntPtr, ByVal p1Bit As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, ByVal pPal As IntPtr, ByVal iXPos As Integer, ByVal iYPos As Integer, ByVal hPal As IntPtr) As Boolean
@@ -364,9 +364,9 @@ Friend Class ImgSource
     ''' pFilter passes the address of the first of uFilterCols × uFilterRows Double values, so a 3 ×
     ''' 3 kernel takes 9.
     ''' </summary>
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_ApplyConvolutionFilterToImage")> Public Shared Function IS40_ApplyConvolutionFilterToImage(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uComponentsPerPixel As UInteger, ByVal uInRowStride As UInteger, ByRef pImageOut As IntPtr, ByVal uOutRowStride As UInteger, ByVal uFilterCols As UInteger, ByVal uFilterRows As UInteger, ByRef pFilter As Double, ByVal k As Double, ByVal uFlags As UInteger) As Boolean
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_ApplyConvolutionFilterToImage")> Public Shared Function IS40_ApplyConvolutionFilterToImage(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uComponentsPerPixel As UInteger, ByVal uInRowStride As UInteger, ByVal pImageOut As IntPtr, ByVal uOutRowStride As UInteger, ByVal uFilterCols As UInteger, ByVal uFilterRows As UInteger, ByRef pFilter As Double, ByVal k As Double, ByVal uFlags As UInteger) As Boolean
     End Function
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_ApplyLUTAndCrossoverMatrixToRGB")> Public Shared Function IS40_ApplyLUTAndCrossoverMatrixToRGB(ByVal pRGB As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, ByRef pLUT As IntPtr, ByRef pMatrix As Double) As Boolean
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_ApplyLUTAndCrossoverMatrixToRGB")> Public Shared Function IS40_ApplyLUTAndCrossoverMatrixToRGB(ByVal pRGB As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, ByVal pLUT As IntPtr, ByRef pMatrix As Double) As Boolean
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_ApplyLUTsToImage")> Public Shared Function IS40_ApplyLUTsToImage(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uChannelsPerPixel As UInteger, ByVal uRowStride As UInteger, ByVal pLUTs As IntPtr, ByVal uFlags As UInteger) As Boolean
     End Function
@@ -375,7 +375,7 @@ Friend Class ImgSource
     ''' </summary>
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_ApplyMatrixToImage")> Public Shared Function IS40_ApplyMatrixToImage(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uBytesPerPixel As UInteger, ByVal uInRowStride As UInteger, ByVal pImageOut As IntPtr, ByVal uOutRowStride As UInteger, ByVal uDoFeedback As UInteger, ByVal fFeedback As Double, ByRef pMatrix As Double, ByVal uFlags As UInteger) As Boolean
     End Function
-    Public Declare Function IS40_ApplyRedEyeFilter Lib "_ISource40.dll" Alias "_IS40_ApplyRedEyeFilter" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByRef pRect As Rect, ByVal uSatLevel As Long, ByVal uColorRange As Long) As Long
+    Public Declare Function IS40_ApplyRedEyeFilter Lib "_ISource40.dll" Alias "_IS40_ApplyRedEyeFilter" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByRef pRect As Rect, ByVal uSatLevel As Integer, ByVal uColorRange As Integer) As Integer
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_AutoBrightnessRGB")> Public Shared Function IS40_AutoBrightnessRGB(ByVal pRGB As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, ByVal uLowThreshold As UInteger, ByVal uHighThreshold As UInteger, ByVal uMode As UInteger) As Boolean
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_BlurImage")> Public Shared Function IS40_BlurImage(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uComponentsPerPixel As UInteger, ByVal uInRowStride As UInteger, ByVal pOut As IntPtr, ByVal uOutRowStride As UInteger, ByVal uLevel As UInteger, ByVal uFlags As UInteger) As Boolean
@@ -401,7 +401,7 @@ Friend Class ImgSource
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_Deinterlace")> Public Shared Function IS40_Deinterlace(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uBytesPerPixel As UInteger, ByVal uRowStride As UInteger, ByVal uFlags As UInteger) As Boolean
     End Function
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_DeinterlaceCollapse")> Public Shared Function IS40_DeinterlaceCollapse(ByRef pMem As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uBytesPerPixel As UInteger, ByVal uRowStride As UInteger, ByVal pOut As IntPtr, ByVal uFlags As UInteger) As Boolean
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_DeinterlaceCollapse")> Public Shared Function IS40_DeinterlaceCollapse(ByVal pMem As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uBytesPerPixel As UInteger, ByVal uRowStride As UInteger, ByVal pOut As IntPtr, ByVal uFlags As UInteger) As Boolean
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_DespeckleImage")> Public Shared Function IS40_DespeckleImage(ByVal pImage As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uBytesPerPixel As UInteger, ByVal uRowStride As UInteger, ByVal uFlags As UInteger) As Boolean
     End Function
@@ -419,7 +419,7 @@ Friend Class ImgSource
     ''' This Declare form also passes pText as ANSI, the Declare default. The same limit on drawable
     ''' characters applies as for the DllImport text calls.
     ''' </summary>
-    Public Declare Function IS40_DrawSmoothTextOnRGB2 Lib "_ISource40.dll" Alias "_IS40_DrawSmoothTextOnRGB2" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal pText As String, ByRef pLogFont As LOGFONT, ByVal uSmoothingFactor As Long, ByRef pTextRect As Rect, ByVal uDrawFlags As Long, ByVal uFlags As Long, ByVal textColor As Long) As Long
+    Public Declare Function IS40_DrawSmoothTextOnRGB2 Lib "_ISource40.dll" Alias "_IS40_DrawSmoothTextOnRGB2" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal pText As String, ByRef pLogFont As LOGFONT, ByVal uSmoothingFactor As Integer, ByRef pTextRect As Rect, ByVal uDrawFlags As Integer, ByVal uFlags As Integer, ByVal textColor As Integer) As Integer
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_DrawSmoothTextOnRGBA")> Public Shared Function IS40_DrawSmoothTextOnRGBA(ByVal pRGB As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, <MarshalAs(UnmanagedType.LPStr)> ByVal pText As String, <MarshalAs(UnmanagedType.LPStr)> ByVal pFontName As String, ByVal uFontHeight As UInteger, ByVal uSmoothingFactor As UInteger, ByRef pTextRect As Rect, ByVal uDrawFlags As UInteger, ByVal uFlags As UInteger, ByVal textColor As UInteger) As Boolean
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_DrawSmoothTextOnRGBA2")> Public Shared Function IS40_DrawSmoothTextOnRGBA2(ByVal pRGB As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, <MarshalAs(UnmanagedType.LPStr)> ByVal pText As String, ByRef pLogFont As LOGFONT, ByVal uSmoothingFactor As UInteger, ByRef pTextRect As Rect, ByVal uDrawFlags As UInteger, ByVal uFlags As UInteger, ByVal textColor As UInteger) As Boolean
@@ -455,7 +455,7 @@ Friend Class ImgSource
     ''' </summary>
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_FindDeskewAngleOneBit")> Public Shared Function IS40_FindDeskewAngleOneBit(ByVal p1Bit As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal uRowStride As UInteger, ByRef pRho As Double, ByVal uFactor As UInteger, ByVal uLimitAngle As UInteger, ByVal uPixelLimit As UInteger, ByVal uFlags As UInteger) As Boolean
     End Function
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_FindNormalizedDifference")> Public Shared Function IS40_FindNormalizedDifference(ByRef p1 As IntPtr, ByRef p2 As IntPtr, ByVal pOutput As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal dMin As Double, ByVal dMax As Double, ByVal dThreshold As Double) As Boolean
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_FindNormalizedDifference")> Public Shared Function IS40_FindNormalizedDifference(ByVal p1 As IntPtr, ByVal p2 As IntPtr, ByVal pOutput As IntPtr, ByVal uWidth As UInteger, ByVal uHeight As UInteger, ByVal dMin As Double, ByVal dMax As Double, ByVal dThreshold As Double) As Boolean
     End Function
     ''' <summary>
     ''' This works in place on packed 1-bit rows.
@@ -641,7 +641,7 @@ Friend Class ImgSource
     ''' successful call the handle is invalid and must not be freed again.
     ''' </summary>
     Public Declare Function GlobalFree Lib "kernel32" Alias "GlobalFree" (ByVal hMem As Integer) As Integer
-    Public Declare Sub IS40_MemCopy Lib "_ISource40.dll" Alias "_IS40_MemCopy" (ByRef pDest As Long, ByRef pSrc As Long, ByVal n As Long)
+    Public Declare Sub IS40_MemCopy Lib "_ISource40.dll" Alias "_IS40_MemCopy" (ByRef pDest As Integer, ByRef pSrc As Integer, ByVal n As Integer)
     ''' <summary>
     ''' This takes no handle, so the level applies library-wide.
     ''' </summary>
@@ -689,19 +689,19 @@ Friend Class ImgSource
     ''' Auto marshals pName as Unicode on current Windows. The other Declare lines in this class
     ''' pass strings as ANSI.
     ''' </summary>
-    Public Declare Auto Function IS40_LoadResourceBitmap Lib "_ISource40.dll" Alias "_IS40_LoadResourceBitmap" (ByVal hInstance As Long, ByVal pName As String, ByVal hInPalette As Long) As Long
+    Public Declare Auto Function IS40_LoadResourceBitmap Lib "_ISource40.dll" Alias "_IS40_LoadResourceBitmap" (ByVal hInstance As Integer, ByVal pName As String, ByVal hInPalette As Integer) As Integer
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_ReadImage")> Public Shared Function IS40_ReadImage(ByVal hSource As IntPtr, ByRef puWidth As Integer, ByRef puHeight As Integer, ByVal uMode As Integer, ByVal uFlags As Integer) As IntPtr
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_ReadImageToHBITMAP")> Public Shared Function IS40_ReadImageToHBITMAP(ByVal hSrc As IntPtr, ByVal hPal As IntPtr, ByVal hDC As IntPtr, ByVal uFlags As UInteger) As IntPtr
     End Function
 
     '-- ENTERING IMGSOURCE22.H(MULTIFRAMEGIFSUPPORT.C):
-    Public Declare Function IS40_AddGIFFrame Lib "_ISource40.dll" Alias "_IS40_AddGIFFrame" (ByVal hGIS As Long, ByVal p8 As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal LeftOfs As Long, ByVal TopOfs As Long, ByVal delayTime As Long, ByVal transIndex As Long, ByVal uBitsPerPixel As Long, ByRef pPal As RGBQUAD, ByVal uDisposal As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_AddGIFFrame Lib "_ISource40.dll" Alias "_IS40_AddGIFFrame" (ByVal hGIS As Integer, ByVal p8 As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal LeftOfs As Integer, ByVal TopOfs As Integer, ByVal delayTime As Integer, ByVal transIndex As Integer, ByVal uBitsPerPixel As Integer, ByRef pPal As RGBQUAD, ByVal uDisposal As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This returns a handle that goes to IS40_AnimatedGIFRenderNextFrame and is released with
     ''' IS40_DestroyAnimatedGIFRender.
     ''' </summary>
-    Public Declare Function IS40_AnimatedGIFRenderInit Lib "_ISource40.dll" Alias "_IS40_AnimatedGIFRenderInit" (ByVal hSource As Long, ByRef uWidth As Long, ByRef uHeight As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_AnimatedGIFRenderInit Lib "_ISource40.dll" Alias "_IS40_AnimatedGIFRenderInit" (ByVal hSource As Integer, ByRef uWidth As Integer, ByRef uHeight As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' puSleepTicks receives the wait before the next frame.
     ''' </summary>
@@ -710,161 +710,161 @@ Friend Class ImgSource
     ''' <summary>
     ''' This takes no handle, so it clears the frame list held by the library.
     ''' </summary>
-    Public Declare Function IS40_ClearGIFFrames Lib "_ISource40.dll" Alias "_IS40_ClearGIFFrames" () As Long
-    Public Declare Function IS40_DestroyAnimatedGIFRender Lib "_ISource40.dll" Alias "_IS40_DestroyAnimatedGIFRender" (ByVal hGIFAni As Long) As Long
-    Public Declare Function IS40_DestroyMultiGIF Lib "_ISource40.dll" Alias "_IS40_DestroyMultiGIF" (ByVal hGIS As Long) As Long
+    Public Declare Function IS40_ClearGIFFrames Lib "_ISource40.dll" Alias "_IS40_ClearGIFFrames" () As Integer
+    Public Declare Function IS40_DestroyAnimatedGIFRender Lib "_ISource40.dll" Alias "_IS40_DestroyAnimatedGIFRender" (ByVal hGIFAni As Integer) As Integer
+    Public Declare Function IS40_DestroyMultiGIF Lib "_ISource40.dll" Alias "_IS40_DestroyMultiGIF" (ByVal hGIS As Integer) As Integer
     ''' <summary>
     ''' All outputs are written through ByRef, including the background and transparency indices.
     ''' </summary>
-    Public Declare Function IS40_GetGIFDims Lib "_ISource40.dll" Alias "_IS40_GetGIFDims" (ByVal hSource As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByRef puBitDepth As Long, ByRef piBackgdIdx As Long, ByRef piTransIdx As Long, ByRef pal As RGBQUAD, ByRef pbInterlaced As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_GetGIFFrame Lib "_ISource40.dll" Alias "_IS40_GetGIFFrame" (ByVal uIndex As Long, ByRef phImage As Long, ByRef pWidth As Long, ByRef pHeight As Long, ByRef pXpos As Long, ByRef pYpos As Long, ByRef pTicks As Long, ByRef pDisposalMethod As Long, ByRef pInputFlag As Long, ByRef pPalType As Long, ByRef pClrTransIndex As Long, ByRef pbInterlaced As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetGIFDims Lib "_ISource40.dll" Alias "_IS40_GetGIFDims" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByRef puBitDepth As Integer, ByRef piBackgdIdx As Integer, ByRef piTransIdx As Integer, ByRef pal As RGBQUAD, ByRef pbInterlaced As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_GetGIFFrame Lib "_ISource40.dll" Alias "_IS40_GetGIFFrame" (ByVal uIndex As Integer, ByRef phImage As Integer, ByRef pWidth As Integer, ByRef pHeight As Integer, ByRef pXpos As Integer, ByRef pYpos As Integer, ByRef pTicks As Integer, ByRef pDisposalMethod As Integer, ByRef pInputFlag As Integer, ByRef pPalType As Integer, ByRef pClrTransIndex As Integer, ByRef pbInterlaced As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This counts the same library-held frame list that IS40_GetGIFFrame indexes.
     ''' </summary>
-    Public Declare Function IS40_GetGIFFrameCount Lib "_ISource40.dll" Alias "_IS40_GetGIFFrameCount" () As Long
+    Public Declare Function IS40_GetGIFFrameCount Lib "_ISource40.dll" Alias "_IS40_GetGIFFrameCount" () As Integer
     ' uBitsPerPixel:  any of 1,2,4, or 8,  don't use 3, 5, 6, or 7
     ' pPal:     global palette for the multiframing GIF
     ' iTransparent:    transparent index, or -1 if none used.
-    Public Declare Function IS40_InitWriteMultiframedGIF Lib "_ISource40.dll" Alias "_IS40_InitWriteMultiframedGIF" (ByVal hDest As Long, ByVal uScreenWidth As Long, ByVal uScreenHeight As Long, ByVal uBitsPerPixel As Long, ByRef pPal As RGBQUAD, ByVal uBackground As Long, ByVal iTransparent As Long, ByVal uLoopCount As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_InitWriteMultiframedGIF Lib "_ISource40.dll" Alias "_IS40_InitWriteMultiframedGIF" (ByVal hDest As Integer, ByVal uScreenWidth As Integer, ByVal uScreenHeight As Integer, ByVal uBitsPerPixel As Integer, ByRef pPal As RGBQUAD, ByVal uBackground As Integer, ByVal iTransparent As Integer, ByVal uLoopCount As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' piTransColor and the palette are written through ByRef.
     ''' </summary>
-    Public Declare Function IS40_ReadGIF Lib "_ISource40.dll" Alias "_IS40_ReadGIF" (ByVal hSource As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByRef piTransColor As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ReadMultiFrameGIF Lib "_ISource40.dll" Alias "_IS40_ReadMultiFrameGIF" (ByVal hSource As Long, ByRef puImageCount As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByRef puLoopCount As Long, ByRef puBackGround As Long, ByRef piTransparency As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_ReadGIF Lib "_ISource40.dll" Alias "_IS40_ReadGIF" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByRef piTransColor As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ReadMultiFrameGIF Lib "_ISource40.dll" Alias "_IS40_ReadMultiFrameGIF" (ByVal hSource As Integer, ByRef puImageCount As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByRef puLoopCount As Integer, ByRef puBackGround As Integer, ByRef piTransparency As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' iBitsPerPixel sets the palette size as 2 to that power, so 1, 2, 4 or 8 bits give 2, 4, 16
     ''' or 256 entries.
     ''' </summary>
-    Public Declare Function IS40_WriteGIF Lib "_ISource40.dll" Alias "_IS40_WriteGIF" (ByVal hDest As Long, ByVal pImg As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uRowStride As Long, ByVal iBackground As Long, ByVal iTransparentIdx As Long, ByVal iBitsPerPixel As Long, ByRef pPal As RGBQUAD, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_WriteGIF Lib "_ISource40.dll" Alias "_IS40_WriteGIF" (ByVal hDest As Integer, ByVal pImg As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uRowStride As Integer, ByVal iBackground As Integer, ByVal iTransparentIdx As Integer, ByVal iBitsPerPixel As Integer, ByRef pPal As RGBQUAD, ByVal uFlags As Integer) As Integer
 
     '/**** HISTOGRAM ****/
-    Public Declare Function IS40_BrightnessHistogramEqualizeImage Lib "_ISource40.dll" Alias "_IS40_BrightnessHistogramEqualizeImage" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uRowStride As Long, ByVal uLoThresh As Long, ByVal uHiThresh As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_BrightnessHistogramStretchImage Lib "_ISource40.dll" Alias "_IS40_BrightnessHistogramStretchImage" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uRowStride As Long, ByVal fLowLimit As Double, ByVal fHighLimit As Double, ByVal uMidPoint As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_BrightnessHistogramEqualizeImage Lib "_ISource40.dll" Alias "_IS40_BrightnessHistogramEqualizeImage" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uRowStride As Integer, ByVal uLoThresh As Integer, ByVal uHiThresh As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_BrightnessHistogramStretchImage Lib "_ISource40.dll" Alias "_IS40_BrightnessHistogramStretchImage" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uRowStride As Integer, ByVal fLowLimit As Double, ByVal fHighLimit As Double, ByVal uMidPoint As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' pHisto passes the address of the first bin, and the counts are written there.
     ''' </summary>
-    Public Declare Function IS40_GetBrightnessHistogram Lib "_ISource40.dll" Alias "_IS40_GetBrightnessHistogram" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uRowStride As Long, ByRef pHisto As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetBrightnessHistogram Lib "_ISource40.dll" Alias "_IS40_GetBrightnessHistogram" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uRowStride As Integer, ByRef pHisto As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' pHisto passes the address of the first bin of the first channel.
     ''' </summary>
-    Public Declare Function IS40_GetImageChannelHistograms Lib "_ISource40.dll" Alias "_IS40_GetImageChannelHistograms" (ByVal pImage As Long, ByVal nWidth As Long, ByVal nHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uRowStride As Long, ByRef pHisto As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_GetOneBitHistogram Lib "_ISource40.dll" Alias "_IS40_GetOneBitHistogram" (ByVal pImage As Long, ByVal nWidth As Long, ByVal nHeight As Long, ByVal uRowStride As Long, ByRef pHisto As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_HistogramEqualizeImage Lib "_ISource40.dll" Alias "_IS40_HistogramEqualizeImage" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uRowStride As Long, ByVal uLoThresh As Long, ByVal uHiThresh As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_HistogramStretchImage Lib "_ISource40.dll" Alias "_IS40_HistogramStretchImage" (ByVal pImage As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uChannelsPerPixel As Long, ByVal uRowStride As Long, ByVal fLowLimit As Double, ByVal fHighLimit As Double, ByVal uMidPoint As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_SaturationHistogramStretchImage Lib "_ISource40.dll" Alias "_IS40_SaturationHistogramStretchImage" (ByVal pRGB As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBytesPerPixel As Long, ByVal uRowStride As Long, ByVal fLowLimit As Double, ByVal fHighLimit As Double, ByVal uMidPoint As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetImageChannelHistograms Lib "_ISource40.dll" Alias "_IS40_GetImageChannelHistograms" (ByVal pImage As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uRowStride As Integer, ByRef pHisto As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_GetOneBitHistogram Lib "_ISource40.dll" Alias "_IS40_GetOneBitHistogram" (ByVal pImage As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal uRowStride As Integer, ByRef pHisto As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_HistogramEqualizeImage Lib "_ISource40.dll" Alias "_IS40_HistogramEqualizeImage" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uRowStride As Integer, ByVal uLoThresh As Integer, ByVal uHiThresh As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_HistogramStretchImage Lib "_ISource40.dll" Alias "_IS40_HistogramStretchImage" (ByVal pImage As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uChannelsPerPixel As Integer, ByVal uRowStride As Integer, ByVal fLowLimit As Double, ByVal fHighLimit As Double, ByVal uMidPoint As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_SaturationHistogramStretchImage Lib "_ISource40.dll" Alias "_IS40_SaturationHistogramStretchImage" (ByVal pRGB As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBytesPerPixel As Integer, ByVal uRowStride As Integer, ByVal fLowLimit As Double, ByVal fHighLimit As Double, ByVal uMidPoint As Integer, ByVal uFlags As Integer) As Integer
 
     '/**** ICC ****/
-    Public Declare Function IS40_GetICCProfile Lib "_ISource40.dll" Alias "_IS40_GetICCProfile" (ByVal hSource As Long, ByVal uTIFFFrameIdx As Long, ByRef phICC As Long, ByRef puICCLen As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_GetICCProfile Lib "_ISource40.dll" Alias "_IS40_GetICCProfile" (ByVal hSource As Integer, ByVal uTIFFFrameIdx As Integer, ByRef phICC As Integer, ByRef puICCLen As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' The profile is held by the library for later writes. pProfile passes the address of the
     ''' first byte.
     ''' </summary>
-    Public Declare Function IS40_SetOutputICCProfile Lib "_ISource40.dll" Alias "_IS40_SetOutputICCProfile" (ByRef pProfile As Long, ByVal uICCLen As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_SetOutputICCProfile Lib "_ISource40.dll" Alias "_IS40_SetOutputICCProfile" (ByRef pProfile As Integer, ByVal uICCLen As Integer, ByVal uFlags As Integer) As Integer
 
     '/**** ICONS ****/
-    Public Declare Function IS40_AddIcon Lib "_ISource40.dll" Alias "_IS40_AddIcon" (ByRef pICS As ISIconStruct) As Long
+    Public Declare Function IS40_AddIcon Lib "_ISource40.dll" Alias "_IS40_AddIcon" (ByRef pICS As ISIconStruct) As Integer
     ''' <summary>
     ''' This takes no handle, so it clears the icon list held by the library.
     ''' </summary>
-    Public Declare Function IS40_ClearIcons Lib "_ISource40.dll" Alias "_IS40_ClearIcons" (ByVal bClearOutputIcons As Long) As Long
-    Public Declare Function IS40_FinishIconWrite Lib "_ISource40.dll" Alias "_IS40_FinishIconWrite" (ByVal hDest As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_GetIconFrame Lib "_ISource40.dll" Alias "_IS40_GetIconFrame" (ByVal uIndex As Long, ByRef pICS As ISIconStruct) As Long
+    Public Declare Function IS40_ClearIcons Lib "_ISource40.dll" Alias "_IS40_ClearIcons" (ByVal bClearOutputIcons As Integer) As Integer
+    Public Declare Function IS40_FinishIconWrite Lib "_ISource40.dll" Alias "_IS40_FinishIconWrite" (ByVal hDest As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_GetIconFrame Lib "_ISource40.dll" Alias "_IS40_GetIconFrame" (ByVal uIndex As Integer, ByRef pICS As ISIconStruct) As Integer
     ''' <summary>
     ''' puCount receives the number of frames, and IS40_GetIconFrame indexes them.
     ''' </summary>
-    Public Declare Function IS40_ReadIconFrames Lib "_ISource40.dll" Alias "_IS40_ReadIconFrames" (ByVal hSrc As Long, ByRef puCount As Long) As Long
+    Public Declare Function IS40_ReadIconFrames Lib "_ISource40.dll" Alias "_IS40_ReadIconFrames" (ByVal hSrc As Integer, ByRef puCount As Integer) As Integer
 
     '/**** IPTC ****/
-    Public Declare Function IS40_IPTCCopyTagsFromInputToOutput Lib "_ISource40.dll" Alias "_IS40_IPTCCopyTagsFromInputToOutput" (ByVal hIPTCW As Long, ByVal hIPTCR As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_IPTCCopyTagsFromInputToOutput Lib "_ISource40.dll" Alias "_IS40_IPTCCopyTagsFromInputToOutput" (ByVal hIPTCW As Integer, ByVal hIPTCR As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' hOut and uSize are written through ByRef.
     ''' </summary>
-    Public Declare Function IS40_IPTCExport Lib "_ISource40.dll" Alias "_IS40_IPTCExport" (ByVal hIPTC As Long, ByRef hOut As Long, ByRef uSize As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_IPTCGetTag Lib "_ISource40.dll" Alias "_IS40_IPTCGetTag" (ByVal hIPTC As Long, ByVal uSection As Long, ByVal uTagID As Long, ByVal uIndex As Long, ByRef phData As Long, ByRef puLen As Long) As Long
-    Public Declare Function IS40_IPTCGetTagList Lib "_ISource40.dll" Alias "_IS40_IPTCGetTagList" (ByVal hIPTC As Long, ByRef phString As Long, ByRef puLen As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_IPTCExport Lib "_ISource40.dll" Alias "_IS40_IPTCExport" (ByVal hIPTC As Integer, ByRef hOut As Integer, ByRef uSize As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_IPTCGetTag Lib "_ISource40.dll" Alias "_IS40_IPTCGetTag" (ByVal hIPTC As Integer, ByVal uSection As Integer, ByVal uTagID As Integer, ByVal uIndex As Integer, ByRef phData As Integer, ByRef puLen As Integer) As Integer
+    Public Declare Function IS40_IPTCGetTagList Lib "_ISource40.dll" Alias "_IS40_IPTCGetTagList" (ByVal hIPTC As Integer, ByRef phString As Integer, ByRef puLen As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This returns a handle released once with IS40_IPTCRelease.
     ''' </summary>
-    Public Declare Function IS40_IPTCInitialize Lib "_ISource40.dll" Alias "_IS40_IPTCInitialize" (ByVal hSrc As Long, ByVal uFrameIdx As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_IPTCInitializeFromByteArray Lib "_ISource40.dll" Alias "_IS40_IPTCInitializeFromByteArray" (ByVal pData As Long, ByVal uDataLength As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_IPTCRelease Lib "_ISource40.dll" Alias "_IS40_IPTCRelease" (ByVal hIPTC As Long) As Long
-    Public Declare Function IS40_IPTCWriteAddTagData Lib "_ISource40.dll" Alias "_IS40_IPTCWriteAddTagData" (ByVal hIPTC As Long, ByVal uSection As Long, ByVal uID As Long, ByVal pData As Long, ByVal uDataLen As Long) As Long
-    Public Declare Function IS40_IPTCWriteDestroy Lib "_ISource40.dll" Alias "_IS40_IPTCWriteDestroy" (ByVal hIPTC As Long) As Long
+    Public Declare Function IS40_IPTCInitialize Lib "_ISource40.dll" Alias "_IS40_IPTCInitialize" (ByVal hSrc As Integer, ByVal uFrameIdx As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_IPTCInitializeFromByteArray Lib "_ISource40.dll" Alias "_IS40_IPTCInitializeFromByteArray" (ByVal pData As Integer, ByVal uDataLength As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_IPTCRelease Lib "_ISource40.dll" Alias "_IS40_IPTCRelease" (ByVal hIPTC As Integer) As Integer
+    Public Declare Function IS40_IPTCWriteAddTagData Lib "_ISource40.dll" Alias "_IS40_IPTCWriteAddTagData" (ByVal hIPTC As Integer, ByVal uSection As Integer, ByVal uID As Integer, ByVal pData As Integer, ByVal uDataLen As Integer) As Integer
+    Public Declare Function IS40_IPTCWriteDestroy Lib "_ISource40.dll" Alias "_IS40_IPTCWriteDestroy" (ByVal hIPTC As Integer) As Integer
     ''' <summary>
     ''' This returns a write handle released once with IS40_IPTCWriteDestroy.
     ''' </summary>
-    Public Declare Function IS40_IPTCWriteInit Lib "_ISource40.dll" Alias "_IS40_IPTCWriteInit" () As Long
+    Public Declare Function IS40_IPTCWriteInit Lib "_ISource40.dll" Alias "_IS40_IPTCWriteInit" () As Integer
 
     '/**** JPG ****/
-    Public Declare Function IS40_AddJPGOutputMarker Lib "_ISource40.dll" Alias "_IS40_AddJPGOutputMarker" (ByVal pData As Long, ByVal uDataLen As Long, ByVal uDataType As Long) As Long
-    Public Declare Function IS40_AddJPGOutputText Lib "_ISource40.dll" Alias "_IS40_AddJPGOutputText" (ByVal pText As String) As Long
+    Public Declare Function IS40_AddJPGOutputMarker Lib "_ISource40.dll" Alias "_IS40_AddJPGOutputMarker" (ByVal pData As Integer, ByVal uDataLen As Integer, ByVal uDataType As Integer) As Integer
+    Public Declare Function IS40_AddJPGOutputText Lib "_ISource40.dll" Alias "_IS40_AddJPGOutputText" (ByVal pText As String) As Integer
     ''' <summary>
     ''' This takes no handle, so it clears the library-held list of input markers.
     ''' </summary>
-    Public Declare Function IS40_ClearJPGInputMarkers Lib "_ISource40.dll" Alias "_IS40_ClearJPGInputMarkers" () As Long
-    Public Declare Function IS40_ClearJPGInputText Lib "_ISource40.dll" Alias "_IS40_ClearJPGInputText" () As Long
-    Public Declare Function IS40_ClearJPGOutputMarkers Lib "_ISource40.dll" Alias "_IS40_ClearJPGOutputMarkers" () As Long
-    Public Declare Function IS40_ClearJPGOutputText Lib "_ISource40.dll" Alias "_IS40_ClearJPGOutputText" () As Long
+    Public Declare Function IS40_ClearJPGInputMarkers Lib "_ISource40.dll" Alias "_IS40_ClearJPGInputMarkers" () As Integer
+    Public Declare Function IS40_ClearJPGInputText Lib "_ISource40.dll" Alias "_IS40_ClearJPGInputText" () As Integer
+    Public Declare Function IS40_ClearJPGOutputMarkers Lib "_ISource40.dll" Alias "_IS40_ClearJPGOutputMarkers" () As Integer
+    Public Declare Function IS40_ClearJPGOutputText Lib "_ISource40.dll" Alias "_IS40_ClearJPGOutputText" () As Integer
     Public Declare Sub IS40_CopyJPGInputMetadataToOutputMetadata Lib "_ISource40.dll" Alias "_IS40_CopyJPGInputMetadataToOutputMetadata" ()
-    Public Declare Function IS40_CopyJPGWithNewMarkers Lib "_ISource40.dll" Alias "_IS40_CopyJPGWithNewMarkers" (ByVal hSource As Long, ByVal hDest As Long, ByVal uFlag As Long) As Long
-    Public Declare Function IS40_DestroyReadJPGLines Lib "_ISource40.dll" Alias "_IS40_DestroyReadJPGLines" (ByVal hSingle As Long) As Long
-    Public Declare Function IS40_DestroyWriteJPGLines Lib "_ISource40.dll" Alias "_IS40_DestroyWriteJPGLines" (ByVal hSingle As Long) As Long
+    Public Declare Function IS40_CopyJPGWithNewMarkers Lib "_ISource40.dll" Alias "_IS40_CopyJPGWithNewMarkers" (ByVal hSource As Integer, ByVal hDest As Integer, ByVal uFlag As Integer) As Integer
+    Public Declare Function IS40_DestroyReadJPGLines Lib "_ISource40.dll" Alias "_IS40_DestroyReadJPGLines" (ByVal hSingle As Integer) As Integer
+    Public Declare Function IS40_DestroyWriteJPGLines Lib "_ISource40.dll" Alias "_IS40_DestroyWriteJPGLines" (ByVal hSingle As Integer) As Integer
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_GetJPGDims")> Public Shared Function IS40_GetJPGDims(ByVal hSource As IntPtr, ByRef puWidth As UInteger, ByRef puHeight As UInteger, ByRef puBitDepth As UInteger, ByRef puColorSpace As UInteger, ByRef puFlags As UInteger, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As UInteger) As Boolean
     End Function
-    Public Declare Function IS40_GetJPGInputMarker Lib "_ISource40.dll" Alias "_IS40_GetJPGInputMarker" (ByVal uIndex As Long, ByRef phData As Long, ByRef puDataLen As Long, ByRef puDataType As Long) As Long
+    Public Declare Function IS40_GetJPGInputMarker Lib "_ISource40.dll" Alias "_IS40_GetJPGInputMarker" (ByVal uIndex As Integer, ByRef phData As Integer, ByRef puDataLen As Integer, ByRef puDataType As Integer) As Integer
     ''' <summary>
     ''' This counts the library-held input markers that IS40_GetJPGInputMarker indexes.
     ''' </summary>
-    Public Declare Function IS40_GetJPGInputMarkerCount Lib "_ISource40.dll" Alias "_IS40_GetJPGInputMarkerCount" () As Long
-    Public Declare Function IS40_GetJPGInputText Lib "_ISource40.dll" Alias "_IS40_GetJPGInputText" (ByVal uIndex As Long) As Long
-    Public Declare Function IS40_GetJPGInputTextCount Lib "_ISource40.dll" Alias "_IS40_GetJPGInputTextCount" () As Long
+    Public Declare Function IS40_GetJPGInputMarkerCount Lib "_ISource40.dll" Alias "_IS40_GetJPGInputMarkerCount" () As Integer
+    Public Declare Function IS40_GetJPGInputText Lib "_ISource40.dll" Alias "_IS40_GetJPGInputText" (ByVal uIndex As Integer) As Integer
+    Public Declare Function IS40_GetJPGInputTextCount Lib "_ISource40.dll" Alias "_IS40_GetJPGInputTextCount" () As Integer
     ''' <summary>
     ''' Lossless JPEG transforms work in whole MCU blocks, so a crop rect is aligned to these sizes.
     ''' With 16 × 16 MCUs, left 35 lies in the block starting at 32.
     ''' </summary>
-    Public Declare Function IS40_GetJPGMCUSize Lib "_ISource40.dll" Alias "_IS40_GetJPGMCUSize" (ByVal hSource As Long, ByRef pMCUX As Long, ByRef pMCUY As Long) As Long
-    Public Declare Function IS40_GetJPGOutputMarker Lib "_ISource40.dll" Alias "_IS40_GetJPGOutputMarker" (ByVal uIndex As Long, ByRef phData As Long, ByRef puDataLen As Long, ByRef puDataType As Long) As Long
-    Public Declare Function IS40_GetJPGOutputMarkerCount Lib "_ISource40.dll" Alias "_IS40_GetJPGOutputMarkerCount" () As Long
+    Public Declare Function IS40_GetJPGMCUSize Lib "_ISource40.dll" Alias "_IS40_GetJPGMCUSize" (ByVal hSource As Integer, ByRef pMCUX As Integer, ByRef pMCUY As Integer) As Integer
+    Public Declare Function IS40_GetJPGOutputMarker Lib "_ISource40.dll" Alias "_IS40_GetJPGOutputMarker" (ByVal uIndex As Integer, ByRef phData As Integer, ByRef puDataLen As Integer, ByRef puDataType As Integer) As Integer
+    Public Declare Function IS40_GetJPGOutputMarkerCount Lib "_ISource40.dll" Alias "_IS40_GetJPGOutputMarkerCount" () As Integer
     ''' <summary>
     ''' This returns a handle that takes one IS40_ReadNextJPGLine per row and is then released with
     ''' IS40_DestroyReadJPGLines.
     ''' </summary>
-    Public Declare Function IS40_InitReadJPGLines Lib "_ISource40.dll" Alias "_IS40_InitReadJPGLines" (ByVal hSource As Long, ByRef puWidth As Long, ByRef puHeight As Long, ByVal uBitsPerPixel As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_InitReadJPGLines Lib "_ISource40.dll" Alias "_IS40_InitReadJPGLines" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByVal uBitsPerPixel As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This returns a handle that takes one IS40_WriteNextJPGLine per row and is then released with
     ''' IS40_DestroyWriteJPGLines.
     ''' </summary>
-    Public Declare Function IS40_InitWriteJPGLines Lib "_ISource40.dll" Alias "_IS40_InitWriteJPGLines" (ByVal hDest As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uQuality As Long, ByVal uBitsPerPixel As Long, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_JPGCanDoLosslessTransform Lib "_ISource40.dll" Alias "_IS40_JPGCanDoLosslessTransform" (ByVal hSource As Long, ByVal uFlag As Long) As Long
-    Public Declare Function IS40_JPGTransform Lib "_ISource40.dll" Alias "_IS40_JPGTransform" (ByVal hSource As Long, ByVal hDest As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_InitWriteJPGLines Lib "_ISource40.dll" Alias "_IS40_InitWriteJPGLines" (ByVal hDest As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uQuality As Integer, ByVal uBitsPerPixel As Integer, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_JPGCanDoLosslessTransform Lib "_ISource40.dll" Alias "_IS40_JPGCanDoLosslessTransform" (ByVal hSource As Integer, ByVal uFlag As Integer) As Integer
+    Public Declare Function IS40_JPGTransform Lib "_ISource40.dll" Alias "_IS40_JPGTransform" (ByVal hSource As Integer, ByVal hDest As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' pCropRect passes the address of the caller's Rect.
     ''' </summary>
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_JPGTransformCrop")> Public Shared Function IS40_JPGTransformCrop(ByVal hSource As IntPtr, ByVal hDest As IntPtr, ByRef pCropRect As Rect, ByVal uFlags As UInteger) As Boolean
     End Function
     Public Declare Function IS40_ReadJPG Lib "_ISource40.dll" Alias "_IS40_ReadJPG" (ByVal hSource As Integer, ByRef puWidth As Integer, ByRef puHeight As Integer, ByVal uBitsPerPixel As Integer, ByVal uFlags As Integer) As Integer
-    Public Declare Function IS40_ReadJPGMarkers Lib "_ISource40.dll" Alias "_IS40_ReadJPGMarkers" (ByVal hSource As Long, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_ReadNextJPGLine Lib "_ISource40.dll" Alias "_IS40_ReadNextJPGLine" (ByVal hSingle As Long, ByRef pRow As Long, ByRef puRowIndex As Long) As Long
+    Public Declare Function IS40_ReadJPGMarkers Lib "_ISource40.dll" Alias "_IS40_ReadJPGMarkers" (ByVal hSource As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_ReadNextJPGLine Lib "_ISource40.dll" Alias "_IS40_ReadNextJPGLine" (ByVal hSingle As Integer, ByRef pRow As Integer, ByRef puRowIndex As Integer) As Integer
     ''' <summary>
     ''' This, like the other JPG setters without a handle, changes library-wide state that later JPG
     ''' reads or writes use.
     ''' </summary>
-    Public Declare Sub IS40_SetJPGDCT Lib "_ISource40.dll" Alias "_IS40_SetJPGDCT" (ByVal uDCT As Long)
+    Public Declare Sub IS40_SetJPGDCT Lib "_ISource40.dll" Alias "_IS40_SetJPGDCT" (ByVal uDCT As Integer)
     ''' <summary>
     ''' The scale is a numerator over a denominator, held by the library for later JPG reads.
     ''' </summary>
-    Public Declare Sub IS40_SetJPGDCTScaleFactors Lib "_ISource40.dll" Alias "_IS40_SetJPGDCTScaleFactors" (ByVal uNumerator As Long, ByVal uDenominator As Long)
+    Public Declare Sub IS40_SetJPGDCTScaleFactors Lib "_ISource40.dll" Alias "_IS40_SetJPGDCTScaleFactors" (ByVal uNumerator As Integer, ByVal uDenominator As Integer)
     ''' <summary>
     ''' uHFactors and uVFactors pass the addresses of the caller's values.
     ''' </summary>
-    Public Declare Sub IS40_SetJPGDownsampleFactors Lib "_ISource40.dll" Alias "_IS40_SetJPGDownsampleFactors" (ByRef uHFactors As Long, ByRef uVFactors As Long)
-    Public Declare Function IS40_SetJPGOutputMarker Lib "_ISource40.dll" Alias "_IS40_SetJPGOutputMarker" (ByVal uIdx As Long, ByVal pData As Long, ByVal uDataLen As Long, ByVal uDataType As Long) As Long
+    Public Declare Sub IS40_SetJPGDownsampleFactors Lib "_ISource40.dll" Alias "_IS40_SetJPGDownsampleFactors" (ByRef uHFactors As Integer, ByRef uVFactors As Integer)
+    Public Declare Function IS40_SetJPGOutputMarker Lib "_ISource40.dll" Alias "_IS40_SetJPGOutputMarker" (ByVal uIdx As Integer, ByVal pData As Integer, ByVal uDataLen As Integer, ByVal uDataType As Integer) As Integer
     ''' <summary>
     ''' This is held by the library for later JPG writes.
     ''' </summary>
-    Public Declare Sub IS40_SetJPGSmoothingFactor Lib "_ISource40.dll" Alias "_IS40_SetJPGSmoothingFactor" (ByVal uSmoothing As Long)
-    Public Declare Function IS40_WriteJPG Lib "_ISource40.dll" Alias "_IS40_WriteJPG" (ByVal hDest As Long, ByVal pImg As Long, ByVal uWidth As Long, ByVal uHeight As Long, ByVal uBitsPerPixel As Long, ByVal uRowStride As Long, ByVal uQuality As Long, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Long) As Long
-    Public Declare Function IS40_WriteNextJPGLine Lib "_ISource40.dll" Alias "_IS40_WriteNextJPGLine" (ByVal hSingle As Long, ByVal pRow As Long) As Long
+    Public Declare Sub IS40_SetJPGSmoothingFactor Lib "_ISource40.dll" Alias "_IS40_SetJPGSmoothingFactor" (ByVal uSmoothing As Integer)
+    Public Declare Function IS40_WriteJPG Lib "_ISource40.dll" Alias "_IS40_WriteJPG" (ByVal hDest As Integer, ByVal pImg As Integer, ByVal uWidth As Integer, ByVal uHeight As Integer, ByVal uBitsPerPixel As Integer, ByVal uRowStride As Integer, ByVal uQuality As Integer, ByRef pDPIStruct As IS4DPIStruct, ByVal uFlags As Integer) As Integer
+    Public Declare Function IS40_WriteNextJPGLine Lib "_ISource40.dll" Alias "_IS40_WriteNextJPGLine" (ByVal hSingle As Integer, ByVal pRow As Integer) As Integer
 
     '-- ENTERING IMGSOURCE19.H(METAFILE.C):
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_ReadMetafile")> Public Shared Function IS40_ReadMetafile(<MarshalAs(UnmanagedType.LPStr)> ByVal pFileName As String, ByRef puWidth As UInteger, ByRef puHeight As UInteger, ByVal uDefWidth As UInteger, ByVal uDefHeight As UInteger, ByVal clrBackground As UInteger, ByVal uFlags As UInteger) As IntPtr
@@ -882,7 +882,7 @@ Friend Class ImgSource
     ''' <summary>
     ''' iXPos and iYPos are signed, so the top image can start left of or above the bottom image.
     ''' </summary>
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_AlphaBlendRGB")> Public Shared Function IS40_AlphaBlendRGB(ByVal pRGB1 As IntPtr, ByVal uBottomWidth As UInteger, ByVal uBottomHeight As UInteger, ByVal uBottomRowStride As UInteger, ByVal pRGB2 As IntPtr, ByVal uTopWidth As UInteger, ByVal uTopHeight As UInteger, ByVal uTopRowStride As UInteger, ByRef pAlphaMask As IntPtr, ByVal iXPos As Integer, ByVal iYPos As Integer, ByVal uFlags As UInteger) As Boolean
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_AlphaBlendRGB")> Public Shared Function IS40_AlphaBlendRGB(ByVal pRGB1 As IntPtr, ByVal uBottomWidth As UInteger, ByVal uBottomHeight As UInteger, ByVal uBottomRowStride As UInteger, ByVal pRGB2 As IntPtr, ByVal uTopWidth As UInteger, ByVal uTopHeight As UInteger, ByVal uTopRowStride As UInteger, ByVal pAlphaMask As IntPtr, ByVal iXPos As Integer, ByVal iYPos As Integer, ByVal uFlags As UInteger) As Boolean
     End Function
     ''' <summary>
     ''' The top image's alpha weights each pixel: 255 keeps the top, 0 keeps the bottom. With alpha
@@ -894,7 +894,7 @@ Friend Class ImgSource
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_Overlay1Bit")> Public Shared Function IS40_Overlay1Bit(ByVal pImageBottom As IntPtr, ByVal uWidthBottom As UInteger, ByVal uHeightBottom As UInteger, ByVal uBottomRowStride As UInteger, ByVal pImageTop As IntPtr, ByVal uWidthTop As UInteger, ByVal uHeightTop As UInteger, ByVal uTopRowStride As UInteger, ByVal iXPos As Integer, ByVal iYPos As Integer, ByVal uMode As UInteger, ByVal uFlags As UInteger) As Boolean
     End Function
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_Overlay1BitMasked")> Public Shared Function IS40_Overlay1BitMasked(ByVal pImageBottom As IntPtr, ByVal uWidthBottom As UInteger, ByVal uHeightBottom As UInteger, ByVal uBottomRowStride As UInteger, ByVal pImageTop As IntPtr, ByVal uWidthTop As UInteger, ByVal uHeightTop As UInteger, ByVal uTopRowStride As UInteger, ByRef pMask As IntPtr, ByVal uMaskRowStride As UInteger, ByVal iXPos As Integer, ByVal iYPos As Integer, ByVal uFlags As UInteger) As Boolean
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_Overlay1BitMasked")> Public Shared Function IS40_Overlay1BitMasked(ByVal pImageBottom As IntPtr, ByVal uWidthBottom As UInteger, ByVal uHeightBottom As UInteger, ByVal uBottomRowStride As UInteger, ByVal pImageTop As IntPtr, ByVal uWidthTop As UInteger, ByVal uHeightTop As UInteger, ByVal uTopRowStride As UInteger, ByVal pMask As IntPtr, ByVal uMaskRowStride As UInteger, ByVal iXPos As Integer, ByVal iYPos As Integer, ByVal uFlags As UInteger) As Boolean
     End Function
     ''' <summary>
     ''' fOpacity weights the top image, and uTransColorIdx names a palette index.
@@ -1267,7 +1267,7 @@ Friend Class ImgSource
     ''' returned handle after this call returns. The delegates behind them must therefore stay
     ''' referenced until the handle is closed with IS40_CloseSource.
     ''' </summary>
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_OpenUserSource")> Public Shared Function IS40_OpenUserSource(ByVal pOpenFn As Long, ByVal pReadFn As Long, ByVal pSeekFn As Long, ByVal pPosFn As Long, ByVal pSizeFn As Long, ByVal pEOFFn As Long, ByVal pCloseFn As Long, ByVal uUserInfo As Long) As Long
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_OpenUserSource")> Public Shared Function IS40_OpenUserSource(ByVal pOpenFn As Integer, ByVal pReadFn As Integer, ByVal pSeekFn As Integer, ByVal pPosFn As Integer, ByVal pSizeFn As Integer, ByVal pEOFFn As Integer, ByVal pCloseFn As Integer, ByVal uUserInfo As Integer) As Integer
     End Function
     ''' <summary>
     ''' pOutBuf is written through the returned destination handle after this call returns. It must
@@ -1281,7 +1281,7 @@ Friend Class ImgSource
     ''' A user-defined destination follows the same rule with eight addresses. Every delegate behind
     ''' them, the write function included, must stay alive until IS40_CloseDest.
     ''' </summary>
-    <DllImport("_ISource40.dll", EntryPoint:="_IS40_OpenUserDest")> Public Shared Function IS40_OpenUserDest(ByVal pOpenFn As Long, ByVal pWriteFn As Long, ByVal pReadFn As Long, ByVal pSeekFn As Long, ByVal pPosFn As Long, ByVal pSizeFn As Long, ByVal pEOFFn As Long, ByVal pCloseFn As Long, ByVal bAppend As Long, ByVal uUserInfo As Long) As Long
+    <DllImport("_ISource40.dll", EntryPoint:="_IS40_OpenUserDest")> Public Shared Function IS40_OpenUserDest(ByVal pOpenFn As Integer, ByVal pWriteFn As Integer, ByVal pReadFn As Integer, ByVal pSeekFn As Integer, ByVal pPosFn As Integer, ByVal pSizeFn As Integer, ByVal pEOFFn As Integer, ByVal pCloseFn As Integer, ByVal bAppend As Integer, ByVal uUserInfo As Integer) As Integer
     End Function
     ''' <summary>
     ''' This returns a count of bytes, and pData must hold at least uDataLen bytes.
@@ -1322,7 +1322,7 @@ Friend Class ImgSource
     End Function
     <DllImport("_ISource40.dll", EntryPoint:="_IS40_GetTIFFPageCount")> Public Shared Function IS40_GetTIFFPageCount(ByVal hSource As IntPtr) As UInteger
     End Function
-    Public Declare Function IS40_GetTIFFTag Lib "_ISource40.dll" Alias "_IS40_GetTIFFTag" (ByVal hSource As Long, ByVal uFrameIdx As Long, ByVal uTiffTagID As Long, ByRef pVarData As Long) As Long
+    Public Declare Function IS40_GetTIFFTag Lib "_ISource40.dll" Alias "_IS40_GetTIFFTag" (ByVal hSource As Integer, ByVal uFrameIdx As Integer, ByVal uTiffTagID As Integer, ByRef pVarData As Integer) As Integer
     ''' <summary>
     ''' This returns a handle that takes IS40_WriteNextTIFFLine per row and is then released with
     ''' IS40_DestroyWriteTIFFLines.
@@ -1355,7 +1355,7 @@ Friend Class ImgSource
     ''' The delegate behind pageCallback is called back while the pages are written, so it must stay
     ''' referenced at least until this call returns.
     ''' </summary>
-    Public Declare Function IS40_WriteTiffMultiViaCB Lib "_ISource40.dll" Alias "_IS40_WriteTiffMultiViaCB" (ByVal hDest As Long, ByVal pageCallback As Long, ByVal uUserData As Long, ByVal uFlags As Long) As Long
+    Public Declare Function IS40_WriteTiffMultiViaCB Lib "_ISource40.dll" Alias "_IS40_WriteTiffMultiViaCB" (ByVal hDest As Integer, ByVal pageCallback As Integer, ByVal uUserData As Integer, ByVal uFlags As Integer) As Integer
     ''' <summary>
     ''' This returns a reader handle released once with IS40_DestroyTIFFReader_TR.
     ''' </summary>
@@ -1603,13 +1603,14 @@ Friend Class ImgSource
     ''' </summary>
     Structure BITMAPINFOHEADER
         Private biSize As UInteger
-        Private biWidth As Long
-        Private biHeight As Long
-        Private biPlanes As UInteger
-        Private biBitCount As UInteger
+        Private biWidth As Integer
+        Private biHeight As Integer
+        Private biPlanes As UShort
+        Private biBitCount As UShort
+        Private biCompression As UInteger
         Private biSizeImage As UInteger
-        Private biXPelsPerMeter As Long
-        Private biYPelsPerMeter As Long
+        Private biXPelsPerMeter As Integer
+        Private biYPelsPerMeter As Integer
         Private biClrUsed As UInteger
         Private biClrImportant As UInteger
     End Structure
@@ -1620,11 +1621,11 @@ Friend Class ImgSource
         ''' These fields are also Private. An instance reaches the text calls only as a whole, by
         ''' reference.
         ''' </summary>
-        Private lfHeight As ULong
-        Private lfWidth As ULong
-        Private lfEscapement As ULong
-        Private lfOrientation As ULong
-        Private lfWeight As ULong
+        Private lfHeight As Integer
+        Private lfWidth As Integer
+        Private lfEscapement As Integer
+        Private lfOrientation As Integer
+        Private lfWeight As Integer
         Private lfItalic As Byte
         Private lfUnderline As Byte
         Private lfStrikeOut As Byte
@@ -1633,7 +1634,7 @@ Friend Class ImgSource
         Private lfClipPrecision As Byte
         Private lfQuality As Byte
         Private lfPitchAndFamily As Byte
-        Private lfFaceName As Char
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=32)> Private lfFaceName As String
     End Structure
 
 End Class

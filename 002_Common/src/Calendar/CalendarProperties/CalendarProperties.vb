@@ -392,9 +392,9 @@ Namespace Calendar.CalendarProperties
         Public Property [Culture]() As System.Globalization.CultureInfo
             Get
                 ' Only the culture name is stored, so each read builds a new CultureInfo and two
-                ' reads return distinct instances. A stored name of Nothing throws
-                ' ArgumentNullException, and an unknown name throws ArgumentException.
-                Return New System.Globalization.CultureInfo(Me.cultureField)
+                ' reads return distinct instances. A month with no culture set reads as the
+                ' invariant culture, and an unknown name throws ArgumentException.
+                Return New System.Globalization.CultureInfo(If(Me.cultureField, ""))
             End Get
             Set(ByVal value As System.Globalization.CultureInfo)
                 ' Only value.Name is kept, so value must not be Nothing; any customized settings

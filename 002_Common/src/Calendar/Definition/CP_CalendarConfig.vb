@@ -223,13 +223,12 @@ Namespace Calendar.Definition
         Private dataFramesField As DataFrames
 
         ''' <summary>
-        ''' yRangeEnd and both xRange bounds take Short values up to 32767. yRangeBegin is SByte and
-        ''' takes only -128 to 127, so a begin of 200 fails to load. Nothing here keeps a begin
-        ''' below its end.
+        ''' Both yRange and both xRange bounds take Short values up to 32767. Nothing here keeps a
+        ''' begin below its end.
         ''' </summary>
         Private yRangeEndField As Short
 
-        Private yRangeBeginField As SByte
+        Private yRangeBeginField As Short
 
         Private xRangeEndField As Short
 
@@ -280,11 +279,11 @@ Namespace Calendar.Definition
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property yRangeBegin() As SByte
+        Public Property yRangeBegin() As Short
             Get
                 Return Me.yRangeBeginField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.yRangeBeginField = value
             End Set
         End Property
@@ -425,13 +424,12 @@ Namespace Calendar.Definition
     Partial Public Class ImageFrame
 
         ''' <summary>
-        ''' Every member is an attribute, so one frame is a single empty element. The source crop
-        ''' mixes types: X and Y are SByte (-128 to 127), while width and height are Short (up to
-        ''' 32767).
+        ''' Every member is an attribute, so one frame is a single empty element. The source crop's
+        ''' X, Y, width and height are Short (up to 32767).
         ''' </summary>
-        Private srcRectangleCropYField As SByte
+        Private srcRectangleCropYField As Short
 
-        Private srcRectangleCropXField As SByte
+        Private srcRectangleCropXField As Short
 
         Private srcRectangleCropWidthField As Short
 
@@ -452,10 +450,10 @@ Namespace Calendar.Definition
         Private haspicField As Boolean
 
         ''' <summary>
-        ''' destRectangleCropY is SByte while destRectangleCropX is Short. The destination Y offset
-        ''' is limited to -128 to 127 and X to -32768 to 32767.
+        ''' The destination offsets destRectangleCropX and destRectangleCropY are Short, -32768 to
+        ''' 32767.
         ''' </summary>
-        Private destRectangleCropYField As SByte
+        Private destRectangleCropYField As Short
 
         Private destRectangleCropXField As Short
 
@@ -473,9 +471,9 @@ Namespace Calendar.Definition
         Private shadowWidthField As Decimal
 
         ''' <summary>
-        ''' Resolution fits only -128 to 127, so a value such as 300 cannot be stored.
+        ''' Resolution is Short, so a print resolution such as 300 fits.
         ''' </summary>
-        Private resolutionField As SByte
+        Private resolutionField As Short
 
         ''' <summary>
         ''' PicPath and OriginalPicPath are separate strings, and a missing attribute reads back as
@@ -531,31 +529,31 @@ Namespace Calendar.Definition
         ''' </summary>
         Private borderWidthField As Decimal
 
-        Private borderColorArgbField As SByte
+        Private borderColorArgbField As Integer
 
         ''' <summary>
-        ''' Angle accepts whole numbers from -128 to 127 only.
+        ''' Angle accepts whole numbers from -32768 to 32767, so a half turn of 180 fits.
         ''' </summary>
-        Private angleField As SByte
+        Private angleField As Short
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property srcRectangleCropY() As SByte
+        Public Property srcRectangleCropY() As Short
             Get
                 Return Me.srcRectangleCropYField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.srcRectangleCropYField = value
             End Set
         End Property
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property srcRectangleCropX() As SByte
+        Public Property srcRectangleCropX() As Short
             Get
                 Return Me.srcRectangleCropXField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.srcRectangleCropXField = value
             End Set
         End Property
@@ -623,11 +621,11 @@ Namespace Calendar.Definition
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property destRectangleCropY() As SByte
+        Public Property destRectangleCropY() As Short
             Get
                 Return Me.destRectangleCropYField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.destRectangleCropYField = value
             End Set
         End Property
@@ -700,11 +698,11 @@ Namespace Calendar.Definition
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property Resolution() As SByte
+        Public Property Resolution() As Short
             Get
                 Return Me.resolutionField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.resolutionField = value
             End Set
         End Property
@@ -896,22 +894,22 @@ Namespace Calendar.Definition
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property BorderColorArgb() As SByte
+        Public Property BorderColorArgb() As Integer
             Get
                 Return Me.borderColorArgbField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Integer)
                 Me.borderColorArgbField = value
             End Set
         End Property
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property Angle() As SByte
+        Public Property Angle() As Short
             Get
                 Return Me.angleField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.angleField = value
             End Set
         End Property
@@ -1236,9 +1234,9 @@ Namespace Calendar.Definition
         Private calendarField As Calendar
 
         ''' <summary>
-        ''' WidthThumbnail and HeightThumbnail are SByte, so neither can exceed 127.
+        ''' WidthThumbnail and HeightThumbnail are Short, so neither can exceed 32767.
         ''' </summary>
-        Private widthThumbnailField As SByte
+        Private widthThumbnailField As Short
 
         Private typeOfBookField As SByte
 
@@ -1257,7 +1255,7 @@ Namespace Calendar.Definition
         ''' </summary>
         Private nameField As SByte
 
-        Private heightThumbnailField As SByte
+        Private heightThumbnailField As Short
 
         ''' <summary>
         ''' BookWidth and BookHeight are Short, up to 32767.
@@ -1321,11 +1319,11 @@ Namespace Calendar.Definition
 
         ''' <remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property WidthThumbnail() As SByte
+        Public Property WidthThumbnail() As Short
             Get
                 Return Me.widthThumbnailField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.widthThumbnailField = value
             End Set
         End Property
@@ -1387,11 +1385,11 @@ Namespace Calendar.Definition
 
         '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()> _
-        Public Property HeightThumbnail() As SByte
+        Public Property HeightThumbnail() As Short
             Get
                 Return Me.heightThumbnailField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.heightThumbnailField = value
             End Set
         End Property

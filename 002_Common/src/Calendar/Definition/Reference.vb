@@ -290,17 +290,12 @@ Namespace Calendar.Definition
             ' Type, Font and Alignment objects come back as new instances, and a property that was
             ' Nothing stays Nothing.
             Try
-                ' FileMode.Create creates Empdata.bin or truncates an existing one, so each call
-                ' overwrites what the previous call left there. The relative path resolves against
-                ' the process working directory, and the content is XML despite the .bin name.
-                Dim stream As System.IO.Stream = System.IO.File.Open("Empdata.bin", System.IO.FileMode.Create)
+                ' Each call writes to a stream in memory of its own, so no file is shared between
+                ' clones or left open when serialization fails.
+                Dim stream As System.IO.Stream = New System.IO.MemoryStream()
                 formatter.Serialize(stream, Me)
-                ' The write stream is closed before the file is reopened: File.Open with only a
-                ' mode opens it with FileShare.None, so a second open while this handle is live
-                ' would throw.
-                stream.Close()
-
-                stream = System.IO.File.Open("Empdata.bin", System.IO.FileMode.Open)
+                ' Read back from the start.
+                stream.Position = 0
                 ' Deserialize returns Object; Option Strict Off lets it be assigned to MonthType
                 ' without an explicit cast.
                 Dim clonedMonthType As MonthType = formatter.Deserialize(stream)
@@ -487,7 +482,8 @@ Namespace Calendar.Definition
         Private haspicField As Boolean
 
         ''' <summary>
-        ''' Width, CenterPointY and Angle are Short, limited to -32768..32767.
+        ''' Width, Height, CenterPointY and Angle are Short, limited to -32768..32767. ColorBG and
+        ''' BorderColorArgb are Integer, so they hold a whole ARGB color.
         ''' </summary>
         Private widthField As Short
 
@@ -502,12 +498,11 @@ Namespace Calendar.Definition
         Private rTLField As Boolean
 
         ''' <summary>
-        ''' Id, Height, ColorBG and BorderColorArgb are SByte, limited to -128..127; a larger number
-        ''' in the XML makes deserialization fail.
+        ''' Id is SByte, limited to -128..127; a larger number in the XML makes deserialization fail.
         ''' </summary>
         Private idField As SByte
 
-        Private heightField As SByte
+        Private heightField As Short
 
         Private hasShadowField As Boolean
 
@@ -515,7 +510,7 @@ Namespace Calendar.Definition
 
         Private hasBorderField As Boolean
 
-        Private colorBGField As SByte
+        Private colorBGField As Integer
 
         Private centerTextField As Boolean
 
@@ -531,7 +526,7 @@ Namespace Calendar.Definition
 
         Private borderWidthField As Decimal
 
-        Private borderColorArgbField As SByte
+        Private borderColorArgbField As Integer
 
         Private angleField As Short
 
@@ -596,11 +591,11 @@ Namespace Calendar.Definition
         End Property
 
         '''<remarks/>
-        <XmlAttributeAttribute()> Public Property Height() As SByte
+        <XmlAttributeAttribute()> Public Property Height() As Short
             Get
                 Return Me.heightField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Short)
                 Me.heightField = value
             End Set
         End Property
@@ -636,11 +631,11 @@ Namespace Calendar.Definition
         End Property
 
         '''<remarks/>
-        <XmlAttributeAttribute()> Public Property ColorBG() As SByte
+        <XmlAttributeAttribute()> Public Property ColorBG() As Integer
             Get
                 Return Me.colorBGField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Integer)
                 Me.colorBGField = value
             End Set
         End Property
@@ -696,11 +691,11 @@ Namespace Calendar.Definition
         End Property
 
         '''<remarks/>
-        <XmlAttributeAttribute()> Public Property BorderColorArgb() As SByte
+        <XmlAttributeAttribute()> Public Property BorderColorArgb() As Integer
             Get
                 Return Me.borderColorArgbField
             End Get
-            Set(ByVal value As SByte)
+            Set(ByVal value As Integer)
                 Me.borderColorArgbField = value
             End Set
         End Property
