@@ -396,10 +396,10 @@ Public Class UcPictureCheckBox
                     myThumb.Save(ms, ImageFormat.Png)
 
 
-                    ' Read from a stream of its own that starts at the first byte and stays open.
-                    Me.PictureBox.Image = Drawing.Image.FromStream(New MemoryStream(ms.ToArray))
-
                     Dim arrImage() As Byte = ms.ToArray
+
+                    ' Read from a stream of its own that starts at the first byte and stays open.
+                    Me.PictureBox.Image = Drawing.Image.FromStream(New MemoryStream(arrImage))
 
                     ' Add throws on an existing key; InitProperties calls this only when the
                     ' path is absent.
