@@ -58,9 +58,8 @@ Public Class frmMessageBox
         '------------------------------------------------------------------------------------
         Dim MyColStyle As ColumnStyle
         Try
-            Dim NumOfrows As Integer = 0
             TableLayoutPanel2.ColumnCount = ButtonNum + 3
-            TableLayoutPanel2.RowCount = NumOfrows
+            TableLayoutPanel2.RowCount = 0
             For i As Integer = 0 To TableLayoutPanel2.ColumnCount - 1
                 TableLayoutPanel2.ColumnStyles.Insert(i, New ColumnStyle)
             Next
@@ -108,8 +107,7 @@ Public Class frmMessageBox
         'add buttons and set design sizes 
         '------------------------------------------------------------------------------------
         Dim i As Integer = 0
-        Dim myButtonsArr(), myButton As Button
-        Dim NumOfRows As Integer = 0
+        Dim myButtonsArr() As Button
         Dim BtnWidth As Integer
         Try
             Me.Icon = My.Resources.icon16x16
@@ -132,7 +130,6 @@ Public Class frmMessageBox
                 Me.Width = BtnWidth
             End If
             Me.Height = lblMessageText.Height + 140
-            NumOfRows = 0
             ReDim myButtonsArr(ButtonNum)
 
             AddColumensToTableLayout()

@@ -7,7 +7,6 @@ Public Class frmMessage
     Private TitleText As String
     Private m_bchkHasChecked As Boolean = False
     Private ClickedBtn As MsgBoxButton
-    Private ans As Integer
     Private lblMsg As Label
     Dim _funbookDir As String
 
@@ -28,9 +27,6 @@ Public Class frmMessage
             m_bchkHasChecked = value
         End Set
     End Property
-#End Region
-
-#Region "Properties"
 
     Public Property ReturnVal() As ButtonString
         Get
@@ -40,30 +36,22 @@ Public Class frmMessage
             ReturnValue = value
         End Set
     End Property
-
 #End Region
     ''' <summary>
     ''' Returns Nothing when the icon file is missing. It also returns Nothing when loading fails,
     ''' because the Catch swallows the error and the function ends without a value.
     ''' </summary>
     Private Function GetFormIco() As Icon
-        Dim myIcon As Icon
         Try
 
-            Dim icoPath As String = (System.Windows.Forms.Application.StartupPath & "\" & "frmIco.ico")
+            Dim icoPath As String = System.Windows.Forms.Application.StartupPath & "\frmIco.ico"
 
             If IO.File.Exists(icoPath) Then
-                Dim tmp As Icon = New Icon(icoPath)
-                If Not tmp Is Nothing Then
-                    myIcon = tmp
-                    Return myIcon
-
-                End If
+                Return New Icon(icoPath)
             End If
             Return Nothing
 
         Catch ex As Exception
-            Dim er As Exception = ex
         End Try
 
 
@@ -114,7 +102,6 @@ Public Class frmMessage
         Try
             ReturnValue.Code = Convert.ToInt32(CType(sender, Button).Tag)
             ReturnValue.Text = CType(sender, Button).Text
-            ans = Convert.ToInt32(CType(sender, Button).Tag)
             ' This is the value the array-based LoadMe returns once ShowDialog ends.
             ClickedBtn = CType(sender.Tag, Integer)
 
@@ -134,11 +121,11 @@ Public Class frmMessage
         Try
             ' RightToLeftLayout mirrors the form only once RightToLeft is set to Yes below.
             Me.RightToLeftLayout = m_RightToLeft
-            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png", Me)
-            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png", Me.Button1)
-            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png", Me.Button2)
-            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png", Me.Button3)
-            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\" & "skins\frmBookEdit\BookEdit_strip.png", Me.Button4)
+            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\skins\frmBookEdit\BookEdit_strip.png", Me)
+            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\skins\frmBookEdit\BookEdit_strip.png", Me.Button1)
+            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\skins\frmBookEdit\BookEdit_strip.png", Me.Button2)
+            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\skins\frmBookEdit\BookEdit_strip.png", Me.Button3)
+            ImagesButton.GetImageToBGSkin(System.Windows.Forms.Application.StartupPath & "\skins\frmBookEdit\BookEdit_strip.png", Me.Button4)
 
 
             Me.SetStyle(ControlStyles.SupportsTransparentBackColor, True)
@@ -162,13 +149,13 @@ Public Class frmMessage
             Me.Text = TitleText
 
             'Set properties
-            Dim b As Integer = (ButtonNum * 125) + 100
+            Dim minWidth As Integer = (ButtonNum * 125) + 100
             ' Example: three buttons give ButtonNum 2 and a minimum of 2*125+100 = 350 px. A wider
             ' label sets the width to its own width plus a 60 px margin.
-            If lblMsg.Width > b Then
+            If lblMsg.Width > minWidth Then
                 Me.Width = lblMsg.Width + 60
             Else
-                Me.Width = b
+                Me.Width = minWidth
             End If
 
             ' The extra 125 px leaves room below the label for the button row.
@@ -184,7 +171,7 @@ Public Class frmMessage
             Dim btn() As Button = {Me.Button1, Me.Button2, Me.Button3, Me.Button4}
             ' Splits the width into ButtonNum+2 slots and centres button i on slot boundary i+1.
             ' Example: width 350 with three buttons gives centres at 87.5, 175 and 262.5.
-            Dim bWidth As Double = Me.Width / (ButtonNum + 2)
+            Dim slotWidth As Double = Me.Width / (ButtonNum + 2)
             For i = 0 To ButtonNum
                 With btn(i)
                     .Visible = True
@@ -199,14 +186,14 @@ Public Class frmMessage
                     End If
 
                     .BackColor = Color.Transparent
-                    .Location = New Point((bWidth * (i + 1)) - (btn(i).Width / 2), lblMsg.Location.Y + lblMsg.Height + 20)
+                    .Location = New Point((slotWidth * (i + 1)) - (btn(i).Width / 2), lblMsg.Location.Y + lblMsg.Height + 20)
                     ' A caption wider than the button widens it to the text width plus 10 px. The
                     ' saved Location keeps the left edge, so the button grows to the right.
-                    Dim tmpwidth As Integer = TextRenderer.MeasureText(.Text, .Font).Width + 10
-                    If tmpwidth > (.Width) Then
-                        Dim ool As Point = .Location
-                        .Width = TextRenderer.MeasureText(.Text, .Font).Width + 10
-                        .Location = ool
+                    Dim textWidth As Integer = TextRenderer.MeasureText(.Text, .Font).Width + 10
+                    If textWidth > .Width Then
+                        Dim oldLocation As Point = .Location
+                        .Width = textWidth
+                        .Location = oldLocation
                     End If
                 End With
                 ' The handler is added on every call. A second LoadMe on the same instance makes
@@ -261,11 +248,11 @@ Public Class frmMessage
             'Set text
             Me.Text = title
             'Set properties
-            Dim b As Integer = (ButtonNum * 125) + 100
-            If lblMsg.Width > b Then
+            Dim minWidth As Integer = (ButtonNum * 125) + 100
+            If lblMsg.Width > minWidth Then
                 Me.Width = lblMsg.Width + 60
             Else
-                Me.Width = b
+                Me.Width = minWidth
             End If
 
             Me.Height = lblMsg.Height + 125
@@ -292,7 +279,7 @@ Public Class frmMessage
                 btn(i).Visible = False
             Next
             'Create buttons
-            Dim bWidth As Double = Me.Width / (ButtonNum + 2)
+            Dim slotWidth As Double = Me.Width / (ButtonNum + 2)
             For i = 0 To ButtonNum
                 With btn(i)
                     .Visible = True
@@ -307,12 +294,12 @@ Public Class frmMessage
 
                     .BackgroundImage = System.Drawing.Image.FromFile(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "skins", "frmBookEdit", "BookEdit_strip.png"))
                     .BackColor = Color.Transparent
-                    .Location = New Point((bWidth * (i + 1)) - (btn(i).Width / 2), lblMsg.Location.Y + lblMsg.Height + 20 + MessSize)
-                    Dim tmpwidth As Integer = TextRenderer.MeasureText(.Text, .Font).Width + 10
-                    If tmpwidth > (.Width) Then
-                        Dim ool As Point = .Location
-                        .Width = TextRenderer.MeasureText(.Text, .Font).Width + 10
-                        .Location = ool
+                    .Location = New Point((slotWidth * (i + 1)) - (btn(i).Width / 2), lblMsg.Location.Y + lblMsg.Height + 20 + MessSize)
+                    Dim textWidth As Integer = TextRenderer.MeasureText(.Text, .Font).Width + 10
+                    If textWidth > .Width Then
+                        Dim oldLocation As Point = .Location
+                        .Width = textWidth
+                        .Location = oldLocation
                     End If
                 End With
                 AddHandler btn(i).Click, AddressOf MyButton_Click
