@@ -153,8 +153,6 @@ Public Class Item
     ''' Passing False gives top-right, right-to-left text in all three labels.
     ''' </summary>
     Public Sub New(ByVal L2R As Boolean)
-        Dim RTL As Boolean = True
-
         InitializeComponent()
         If Not L2R Then
             lblDescription.TextAlign = ContentAlignment.TopRight
@@ -163,7 +161,7 @@ Public Class Item
             lblDescription.RightToLeft = Windows.Forms.RightToLeft.Yes
             lblPages.RightToLeft = Windows.Forms.RightToLeft.Yes
             lblSize.RightToLeft = Windows.Forms.RightToLeft.Yes
-        ElseIf L2R = RTL Then
+        ElseIf L2R Then
             lblDescription.TextAlign = ContentAlignment.TopCenter
             lblPages.TextAlign = ContentAlignment.TopCenter
             lblSize.TextAlign = ContentAlignment.TopCenter
