@@ -239,7 +239,7 @@ Namespace Calendar.Definition
         
         ''' <summary>
         ''' MonthType holds the look of one month: three cell styles, a control position, month and
-        ''' year, a background image and a culture name. Partial, so MonthDefinition.vb adds to this
+        ''' year, a background image and a culture name. Partial, so MonthType.vb adds to this
         ''' same class.
         ''' </summary>
         Private dayCaptionField As Type
@@ -302,8 +302,7 @@ Namespace Calendar.Definition
                 stream.Close()
                 Return clonedMonthType
             Catch ex As Exception
-                ' Any failure, whether file I/O or serialization, yields Nothing rather than an
-                ' exception.
+                ' Any failure of the round trip yields Nothing rather than an exception.
                 Return Nothing
             End Try
         End Function
