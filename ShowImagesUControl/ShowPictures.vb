@@ -256,7 +256,7 @@ Partial Public Class ShowPictures
         End If
         Dim di As IO.DirectoryInfo
         Dim oFileInfo As IO.FileInfo
-        Dim imagesPaths As Object
+        Dim imagesPaths As SortedList(Of String, Integer)
         Dim iCounterRow As Integer
         Dim sExtensionFile As String
 
@@ -338,7 +338,7 @@ Partial Public Class ShowPictures
         End If
         Dim di As IO.DirectoryInfo
         Dim oFileInfo As IO.FileInfo
-        Dim imagesPaths As Object
+        Dim imagesPaths As SortedList(Of String, Integer)
         Dim iCounterRow As Integer
         Dim sExtensionFile As String
         Dim npcArray As UcPictureCheckBox()
@@ -374,7 +374,7 @@ Partial Public Class ShowPictures
         If bVisibleLabel = False Then
             iProfit = 0
         End If
-        Dim imagesPaths As Object
+        Dim imagesPaths As SortedList(Of String, Integer)
         Dim iCounterRow As Integer
         Try
             RemoveControl()
@@ -449,7 +449,6 @@ Partial Public Class ShowPictures
 
             For iCounterRow As Integer = 0 To lstPathes.Count - 1
                 Me.Cursor = Cursors.WaitCursor
-                iCount = sdUcPictures.Values.Count
                 ' Keys start from the current count; after a clear they run 0, 1, 2 in step with
                 ' the path values.
                 iCount = sdUcPictures.Count
@@ -663,9 +662,7 @@ Partial Public Class ShowPictures
     End Function
     Public Sub RefreshPicture(ByVal sPath As String)
 
-        Dim iCount As Integer = slPicOfName(sPath)
-
-        sdUcPictures(iCount).InitProperties(sPath, True)
+        sdUcPictures(slPicOfName(sPath)).InitProperties(sPath, True)
     End Sub
     ''' <summary>
     ''' Only the lookups and layout counters are reset; tiles already in Controls stay there and are
@@ -843,13 +840,13 @@ Partial Public Class ShowPictures
         Next
     End Sub
     Public Function GetPathesAsCheked() As List(Of String)
-        Dim piclstLow As New List(Of String)
+        Dim checkedPaths As New List(Of String)
         For Each pic As UcPictureCheckBox In sdUcPictures.Values
             If pic.ChbPicture.Checked = True Then
-                piclstLow.Add(pic.FileImage)
+                checkedPaths.Add(pic.FileImage)
             End If
         Next
-        Return piclstLow
+        Return checkedPaths
     End Function
     Public Function GetListOfPictures() As String()
         Dim npcArray(sdUcPictures.Count - 1) As String
@@ -869,10 +866,8 @@ Partial Public Class ShowPictures
 #Region " Q- Travka Start @ "
     Public Function ReturnNumOfPages(ByVal sPath As String, Optional ByRef bCover As Boolean = False, Optional ByRef bPages As Boolean = False) As String
         Dim _Text As String = Nothing
-        Dim _TextCoverCh As String = Nothing
         If slPicOfName.ContainsKey(sPath) Then
             _Text = ""
-            _TextCoverCh = ""
             ' Builds a comma list of page marks and reports a cover mark through bCover. Keys "1",
             ' "cover", "3" give "1, 3" with bCover and bPages True. Both flags are only ever set
             ' to True here, so callers pass them in False.
@@ -883,9 +878,8 @@ Partial Public Class ShowPictures
                     If _Text = "" Then
                         _Text = sNumOfPage
                     Else
-                        _Text = _TextCoverCh + ", " & sNumOfPage
+                        _Text = _Text & ", " & sNumOfPage
                     End If
-                    _TextCoverCh = _Text
                 End If
             Next
             If _Text <> "" Then
@@ -1014,7 +1008,7 @@ Partial Public Class ShowPictures
         MyBase.WndProc(m)
     End Sub
 
-#Region "ToolTip's Funcs"
+#Region "Tile events"
 
 
     Private Sub Picdouble_Click(ByVal sender As Object, ByVal e As UCPictureCheckBoxEventArgs)

@@ -46,7 +46,7 @@ Public Class UcPictureCheckBox
     ''' <summary>
     ''' 20507 is 0x501B, the GDI+ property tag id of the embedded EXIF thumbnail.
     ''' </summary>
-    Dim THUMBNAIL_DATA As Integer = 20507
+    Const THUMBNAIL_DATA As Integer = 20507
 
     Private m_bDrawRectangele As Boolean = False
     Private m_bError As Boolean = False
@@ -89,9 +89,7 @@ Public Class UcPictureCheckBox
     Public Property sSize() As Size
 
         Get
-            Dim x As Size
-            x = New Size(iWidth, iHeight)
-            Return x
+            Return New Size(iWidth, iHeight)
         End Get
 
         Set(ByVal value As Size)
@@ -493,11 +491,10 @@ Public Class UcPictureCheckBox
 
         If bDrawRectangele = True Then
 
-            Dim newGraphics As Graphics = e.Graphics
             Dim Brush As New SolidBrush(Color.FromArgb(60, Color.DarkBlue))
             Dim newRect As New Rectangle(0, 0, PictureBox.Width, PictureBox.Height)
 
-            newGraphics.FillRectangle(Brush, newRect)
+            e.Graphics.FillRectangle(Brush, newRect)
             Brush.Dispose()
         End If
 
@@ -508,8 +505,7 @@ Public Class UcPictureCheckBox
         End If
         If m_bQuality = True Then
 
-            ' 3 is Quality.minimal.
-            If m_iQuality = 3 Then
+            If m_iQuality = Quality.minimal Then
                 e.Graphics.FillEllipse(Brushes.Yellow, 0, 0, 10, 10)
 
             End If
