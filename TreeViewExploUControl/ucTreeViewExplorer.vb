@@ -1,6 +1,6 @@
 Imports System.IO
 Public Class ucTreeViewExplorere
-    Dim shell321 As Shell32.Shell = New Shell32.ShellClass
+    Dim shell As Shell32.Shell = New Shell32.ShellClass
     Public Enum ImagesToTree
         folder
         DeskTop
@@ -38,8 +38,8 @@ Public Class ucTreeViewExplorere
             Dim BmpdriveA, Bmpdrive, BmpCdrom, BmpNet As Object
             BmpMycomputer = My.Resources.myComputer
             BmpDestop = My.Resources.DeskTop
-            BmpMyPic = My.Resources.myDoc
-            Bmpmydoc = My.Resources.MyPic
+            Bmpmydoc = My.Resources.myDoc
+            BmpMyPic = My.Resources.MyPic
             BmpdriveA = My.Resources.A
             Bmpdrive = My.Resources.c
             BmpCdrom = My.Resources.Disk
@@ -50,21 +50,21 @@ Public Class ucTreeViewExplorere
             iicon.Images.Add(My.Resources.folder)
             iicon.Images.Add(BmpDestop)
             iicon.Images.Add(BmpMycomputer)
-            iicon.Images.Add(BmpMyPic)
             iicon.Images.Add(Bmpmydoc)
+            iicon.Images.Add(BmpMyPic)
             iicon.Images.Add(BmpdriveA)
             iicon.Images.Add(Bmpdrive)
             iicon.Images.Add(BmpCdrom)
             iicon.Images.Add(BmpNet)
             TreeViewExplorere.ImageList = iicon
             Dim dFolder As Shell32.Folder
-            dFolder = shell321.NameSpace(Shell32.ShellSpecialFolderConstants.ssfDESKTOPDIRECTORY)
+            dFolder = shell.NameSpace(Shell32.ShellSpecialFolderConstants.ssfDESKTOPDIRECTORY)
             InitSpecial(dFolder, ImagesToTree.DeskTop)
-            dFolder = shell321.NameSpace(Shell32.ShellSpecialFolderConstants.ssfDRIVES)
+            dFolder = shell.NameSpace(Shell32.ShellSpecialFolderConstants.ssfDRIVES)
             InitSpecial(dFolder, ImagesToTree.MyComp)
-            dFolder = shell321.NameSpace(Shell32.ShellSpecialFolderConstants.ssfPERSONAL)
+            dFolder = shell.NameSpace(Shell32.ShellSpecialFolderConstants.ssfPERSONAL)
             InitSpecial(dFolder, ImagesToTree.MyDoc)
-            dFolder = shell321.NameSpace(Shell32.ShellSpecialFolderConstants.ssfMYPICTURES)
+            dFolder = shell.NameSpace(Shell32.ShellSpecialFolderConstants.ssfMYPICTURES)
             InitSpecial(dFolder, ImagesToTree.MyPic)
         Catch ex As Exception
         End Try
@@ -88,7 +88,7 @@ Public Class ucTreeViewExplorere
         TreeViewExplorere.Nodes(TreeViewExplorere.Nodes.Count - 1).Tag = dPath
         TreeViewExplorere.Nodes(TreeViewExplorere.Nodes.Count - 1).ImageIndex = iImageIndex
         TreeViewExplorere.Nodes(TreeViewExplorere.Nodes.Count - 1).SelectedImageIndex = iImageIndex
-        If dfolder.Title = shell321.NameSpace(Shell32.ShellSpecialFolderConstants.ssfDRIVES).Title Then
+        If dfolder.Title = shell.NameSpace(Shell32.ShellSpecialFolderConstants.ssfDRIVES).Title Then
             sMycomputer = dPath
             ' Nodes(1) is the My Computer root only while it is the second root added in
             ' InitDirectoryTreeView; expanding it fills in the drive list.
@@ -130,7 +130,7 @@ Public Class ucTreeViewExplorere
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub BuildDirectories(ByVal path As String, ByVal CurTreeNode2 As System.Windows.Forms.TreeNode)
+    Private Sub BuildDirectories(ByVal path As String, ByVal CurTreeNode As System.Windows.Forms.TreeNode)
         Try
             Dim dfs As New IO.DirectoryInfo(path)
             Dim MyList As New List(Of String)
@@ -149,14 +149,14 @@ Public Class ucTreeViewExplorere
                 MyList.CopyTo(arrfd)
                 Array.Sort(arrfd, fileSorter)
                 For i = 0 To arrfd.Length - 1
-                    CurTreeNode2.Nodes.Add(New TreeNode(arrfd(i), 0, 0))
+                    CurTreeNode.Nodes.Add(New TreeNode(arrfd(i), 0, 0))
                     ' For example "C:\Users" & "\" & "Docs" gives "C:\Users\Docs".
-                    CurTreeNode2.Nodes(CurTreeNode2.Nodes.Count - 1).Tag = CurTreeNode2.Tag & "\" & arrfd(i)
+                    CurTreeNode.Nodes(CurTreeNode.Nodes.Count - 1).Tag = CurTreeNode.Tag & "\" & arrfd(i)
                 Next
                 ' Every subfolder gets a placeholder, so even empty folders show an expand box
                 ' until opened.
-                For Each node1 As TreeNode In CurTreeNode2.Nodes
-                    node1.Nodes.Add(0)
+                For Each node As TreeNode In CurTreeNode.Nodes
+                    node.Nodes.Add(0)
                 Next
             Catch ex As UnauthorizedAccessException
             End Try
