@@ -127,9 +127,8 @@ Public Class ShowPicturesInUserCtr
         'remove old Control und Funktion in dispose ... von ShowPictures auch aufrufen
         RemoveControl()
 
-        dctShowPicture1 = New SortedList(Of String, SortedList(Of Integer, String))
-        ' This replaces the list created on the line above. From here on, later changes by the
-        ' caller to the passed list are seen by MoveShowPicture.
+        ' From here on, later changes by the caller to the passed list are seen by
+        ' MoveShowPicture.
         dctShowPicture1 = dctShowPicture
 
         'leere Liste für weitere Ausdrücke
@@ -458,8 +457,8 @@ Public Class ShowPicturesInUserCtr
                 Dim t As String
                 For Each t In slShowPictureUCtr.Keys
                     'ShowPictures..
-                    If slShowPictureUCtr(CStr(t)) IsNot Nothing Then
-                        slShowPictureUCtr(CStr(t)).Dispose()
+                    If slShowPictureUCtr(t) IsNot Nothing Then
+                        slShowPictureUCtr(t).Dispose()
                     End If
                 Next
                 slShowPictureUCtr.Clear()
